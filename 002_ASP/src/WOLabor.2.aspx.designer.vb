@@ -1,0 +1,5 @@
+Partial Public Class WOLabor
+    Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
+
+End Class
