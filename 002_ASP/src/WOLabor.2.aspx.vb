@@ -148,7 +148,7 @@ Partial Public Class WOLabor
     End Sub
 
 
-    Protected Sub AddMeToThisTask()
+    Protected Sub AddMeToThisTask(ByVal sender As Object, ByVal e As EventArgs)
         Call EnableAllDetail()
         cmdAddNew.Visible = False
         ' In a demo session, two or more existing rows block the add, which keeps a task at two

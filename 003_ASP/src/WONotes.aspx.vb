@@ -384,7 +384,7 @@ Public Class WONotes
     ''' Inserts a note row with no text, using the Session print defaults that SetDatasource loaded.
     ''' It then selects the last listed row and loads it into the editor.
     ''' </summary>
-    Protected Sub AddNewNote()
+    Protected Sub AddNewNote(ByVal sender As Object, ByVal e As EventArgs)
 
         Dim strConnString As String
 

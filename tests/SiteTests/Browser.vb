@@ -1,0 +1,102 @@
+Imports System.Net
+Imports System.Net.Http
+Imports HtmlAgilityPack
+
+' Drives the site as a browser does: GET a page, fill in its form and post it back with the
+' hidden fields (__VIEWSTATE, __EVENTVALIDATION ...) it holds. Controls are named by their ID,
+' the last part of their ASP.NET name (ctl00$ContentPlaceHolder1$txtUserID -> txtUserID).
+Public Class Browser
+    Private ReadOnly baseUrl As Uri
+    Private ReadOnly client As HttpClient
+    Public Property Url As Uri
+    Public Property Html As String
+    Public Property Doc As HtmlDocument
+
+    Public Sub New(ByVal site As SiteFixture)
+        baseUrl = New Uri(site.BaseUrl)
+        client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+        client.Timeout = TimeSpan.FromMinutes(2)
+    End Sub
+
+    Public Function Open(ByVal page As String) As Browser
+        Return Load(client.GetAsync(New Uri(baseUrl, page)).Result)
+    End Function
+
+    Private Function Load(ByVal response As HttpResponseMessage) As Browser
+        Url = response.RequestMessage.RequestUri
+        Html = response.Content.ReadAsStringAsync().Result
+        If response.StatusCode <> HttpStatusCode.OK Then Throw New Exception(CInt(response.StatusCode) & " " & Url.ToString() & vbLf & Html)
+        Doc = New HtmlDocument()
+        Doc.LoadHtml(Html)
+        Return Me
+    End Function
+
+    ' The full name of the control with this ID.
+    Public Function NameOf_(ByVal id As String) As String
+        For Each node As HtmlNode In If(Doc.DocumentNode.SelectNodes("//*[@name]"), Enumerable.Empty(Of HtmlNode)())
+            Dim name As String = node.GetAttributeValue("name", "")
+            If name = id OrElse name.EndsWith("$" & id) Then Return name
+        Next
+        Throw New Exception("no control " & id & " on " & Url.ToString())
+    End Function
+
+    ' The form as the browser would send it, before any button.
+    Public Function Form() As Dictionary(Of String, String)
+        Dim values As New Dictionary(Of String, String)
+        For Each node As HtmlNode In If(Doc.DocumentNode.SelectNodes("//input[@name]|//select[@name]|//textarea[@name]"), Enumerable.Empty(Of HtmlNode)())
+            Dim name As String = node.GetAttributeValue("name", "")
+            Select Case node.Name
+                Case "select"
+                    Dim chosen As HtmlNode = If(node.SelectSingleNode("option[@selected]"), node.SelectSingleNode("option"))
+                    If chosen IsNot Nothing Then values(name) = WebUtility.HtmlDecode(chosen.GetAttributeValue("value", chosen.InnerText))
+                Case "textarea"
+                    values(name) = WebUtility.HtmlDecode(node.InnerText)
+                Case Else
+                    Select Case node.GetAttributeValue("type", "text").ToLower()
+                        Case "submit", "button", "image", "file"
+                        Case "checkbox", "radio"
+                            If node.Attributes("checked") IsNot Nothing Then values(name) = node.GetAttributeValue("value", "on")
+                        Case Else
+                            values(name) = WebUtility.HtmlDecode(node.GetAttributeValue("value", ""))
+                    End Select
+            End Select
+        Next
+        Return values
+    End Function
+
+    ' Posts the form back with the given fields (by ID) set, as a click on the button with this ID.
+    Public Function Click(ByVal button As String, ParamArray fields As String()) As Browser
+        Dim values As Dictionary(Of String, String) = Filled(fields)
+        Dim node As HtmlNode = Doc.DocumentNode.SelectSingleNode("//input[@name='" & NameOf_(button) & "']")
+        values(node.GetAttributeValue("name", "")) = WebUtility.HtmlDecode(node.GetAttributeValue("value", ""))
+        Return Post(values)
+    End Function
+
+    ' Posts the form back as __doPostBack(target, argument) does (links, grid commands, AutoPostBack).
+    Public Function PostBack(ByVal target As String, ByVal argument As String, ParamArray fields As String()) As Browser
+        Dim values As Dictionary(Of String, String) = Filled(fields)
+        values("__EVENTTARGET") = NameOf_(target)
+        values("__EVENTARGUMENT") = argument
+        Return Post(values)
+    End Function
+
+    Private Function Filled(ByVal fields As String()) As Dictionary(Of String, String)
+        Dim values As Dictionary(Of String, String) = Form()
+        For i As Integer = 0 To fields.Length - 2 Step 2
+            values(NameOf_(fields(i))) = fields(i + 1)
+        Next
+        Return values
+    End Function
+
+    Private Function Post(ByVal values As Dictionary(Of String, String)) As Browser
+        Dim action As String = WebUtility.HtmlDecode(Doc.DocumentNode.SelectSingleNode("//form").GetAttributeValue("action", Url.ToString()))
+        Return Load(client.PostAsync(New Uri(Url, action), New FormUrlEncodedContent(values)).Result)
+    End Function
+
+    ' The text of the element with this ID (its client ID ends with it).
+    Public Function Text(ByVal id As String) As String
+        Dim node As HtmlNode = Doc.DocumentNode.SelectSingleNode("//*[@id='" & id & "' or substring(@id, string-length(@id) - string-length('_" & id & "') + 1) = '_" & id & "']")
+        If node Is Nothing Then Return Nothing
+        Return WebUtility.HtmlDecode(If(node.Name = "input", node.GetAttributeValue("value", ""), node.InnerText)).Trim()
+    End Function
+End Class
