@@ -1,4 +1,6 @@
 Imports System.Web
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
 
 Namespace ASP
     ' The site's application class (Global.asax). Application("CurrentUsers") counts the live
@@ -16,6 +18,25 @@ Namespace ASP
             Application.Lock()
             If Application("CurrentUsers") > 0 Then Application("CurrentUsers") = Application("CurrentUsers") - 1
             Application.UnLock()
+        End Sub
+
+        ' Mono's SqlDataSource reloads the view state of parameters that a page added in code
+        ' before it has made their collections, and fails on the postback. Making them once the
+        ' controls are initialized lets the pages' SelectParameters.Add work as it does on .NET.
+        Protected Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
+            Dim page As Page = TryCast(Context.Handler, Page)
+            If page IsNot Nothing Then AddHandler page.InitComplete, Sub() MakeParameterCollections(page)
+        End Sub
+
+        Private Shared Sub MakeParameterCollections(ByVal parent As Control)
+            For Each child As Control In parent.Controls
+                Dim source As SqlDataSource = TryCast(child, SqlDataSource)
+                If source IsNot Nothing Then
+                    For Each parameters As ParameterCollection In {source.SelectParameters, source.InsertParameters, source.UpdateParameters, source.DeleteParameters, source.FilterParameters}
+                    Next
+                End If
+                MakeParameterCollections(child)
+            Next
         End Sub
     End Class
 End Namespace

@@ -10,6 +10,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class WOSign
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     '''<summary>
     '''Head1 control.

@@ -3,6 +3,7 @@ Imports System.Web.UI.WebControls
 
 Partial Class WODetails
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
     Protected Sub SetDatasource()
         '  need to populate data source before begin
         If Not Page.IsPostBack Then

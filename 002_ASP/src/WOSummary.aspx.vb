@@ -8,6 +8,7 @@ Imports System.Data
 
 Partial Class WOSummary
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Protected Sub SetDatasource()
 

@@ -5,6 +5,7 @@ Imports System.Web.UI.WebControls
 
 Public Class WOList
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Protected WithEvents lblSummaryHdr As Global.System.Web.UI.WebControls.Label
     Protected WithEvents RadioButtonList1 As Global.System.Web.UI.WebControls.RadioButtonList

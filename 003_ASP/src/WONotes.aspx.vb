@@ -10,6 +10,7 @@ Imports System.Text
 
 Public Class WONotes
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' Clears the task labels, reloads task details and the print-on defaults into Session, then

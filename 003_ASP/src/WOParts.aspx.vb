@@ -9,6 +9,7 @@ Imports System.Data.SqlClient
 
 Public Class WOParts
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Protected WithEvents ModalPopupExtender1 As Global.AjaxControlToolkit.ModalPopupExtender
     Protected WithEvents ModalPopupExtender2 As Global.AjaxControlToolkit.ModalPopupExtender

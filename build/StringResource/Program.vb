@@ -3,7 +3,9 @@ Imports System.Text
 
 ' Writes the string resource of a part: StringResource OUTPUT.res SEGMENT...
 ' Each segment file is named OFFSET_SIZE_name.html; its UTF-8 text is placed at OFFSET in one
-' blob and padded with spaces to SIZE bytes (the file's final line break is not part of it). The blob becomes Win32 resource 101 of a .res file,
+' blob, padded with spaces to SIZE bytes (the file's final line break is not part of it). The
+' spaces go before the text's last line break, where they don't change a string the text may
+' begin or end inside; a text on one line is padded at its end. The blob becomes Win32 resource 101 of a .res file,
 ' which the page classes read through ReadStringResource.
 Module Program
     Function Main(ByVal args As String()) As Integer
@@ -20,18 +22,27 @@ Module Program
             Do While blob.Count < offset + size
                 blob.Add(32)
             Loop
-            For i As Integer = 0 To text.Length - 1
+            Dim lastBreak As Integer = Array.LastIndexOf(text, CByte(10))
+            Dim tail As Integer = If(lastBreak < 0, 0, text.Length - lastBreak)
+            For i As Integer = 0 To text.Length - tail - 1
                 blob(offset + i) = text(i)
             Next
+            For i As Integer = text.Length - tail To text.Length - 1
+                blob(offset + size - text.Length + i) = text(i)
+            Next
         Next
-        Using res As New BinaryWriter(File.Create(args(0)))
-            WriteHeader(res, 0, 0, 0, 0)
-            WriteHeader(res, blob.Count, 10, 101, &H30)
-            res.Write(blob.ToArray())
-            Do While res.BaseStream.Length Mod 4 <> 0
-                res.Write(CByte(0))
-            Loop
-        End Using
+        Dim buffer As New MemoryStream
+        Dim res As New BinaryWriter(buffer)
+        WriteHeader(res, 0, 0, 0, 0)
+        WriteHeader(res, blob.Count, 10, 101, &H30)
+        res.Write(blob.ToArray())
+        Do While buffer.Length Mod 4 <> 0
+            res.Write(CByte(0))
+        Loop
+        ' Rewritten only when it changed, so that an unchanged part is not compiled again.
+        If Not File.Exists(args(0)) OrElse Not File.ReadAllBytes(args(0)).SequenceEqual(buffer.ToArray()) Then
+            File.WriteAllBytes(args(0), buffer.ToArray())
+        End If
         Return 0
     End Function
 

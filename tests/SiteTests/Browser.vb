@@ -5,7 +5,11 @@ Imports HtmlAgilityPack
 ' Drives the site as a browser does: GET a page, fill in its form and post it back with the
 ' hidden fields (__VIEWSTATE, __EVENTVALIDATION ...) it holds. Controls are named by their ID,
 ' the last part of their ASP.NET name (ctl00$ContentPlaceHolder1$txtUserID -> txtUserID).
+' Disposing it ends its session (Timeout.aspx), as the unregistered demonstration allows one
+' session at a time.
 Public Class Browser
+    Implements IDisposable
+
     Private ReadOnly baseUrl As Uri
     Private ReadOnly client As HttpClient
     Public Property Url As Uri
@@ -18,6 +22,16 @@ Public Class Browser
         client.Timeout = TimeSpan.FromMinutes(2)
     End Sub
 
+    Public Sub Dispose() Implements IDisposable.Dispose
+        client.GetAsync(New Uri(baseUrl, "Timeout.aspx")).Result.Dispose()
+        client.Dispose()
+    End Sub
+
+    ' Opens the login page and logs in; Continue leads to the work order list.
+    Public Function LogIn(ByVal techId As String, ByVal password As String) As Browser
+        Return Open("Default.aspx").Click("ButtonSubmit", "txtUserID", techId, "txtPwd", password).Click("ButtonContinue")
+    End Function
+
     Public Function Open(ByVal page As String) As Browser
         Return Load(client.GetAsync(New Uri(baseUrl, page)).Result)
     End Function
@@ -25,9 +39,9 @@ Public Class Browser
     Private Function Load(ByVal response As HttpResponseMessage) As Browser
         Url = response.RequestMessage.RequestUri
         Html = response.Content.ReadAsStringAsync().Result
-        If response.StatusCode <> HttpStatusCode.OK Then Throw New Exception(CInt(response.StatusCode) & " " & Url.ToString() & vbLf & Html)
         Doc = New HtmlDocument()
         Doc.LoadHtml(Html)
+        If response.StatusCode <> HttpStatusCode.OK Then Throw New Exception(CInt(response.StatusCode) & " " & Url.ToString() & vbLf & WebUtility.HtmlDecode(Doc.DocumentNode.SelectSingleNode("//body").InnerText))
         Return Me
     End Function
 

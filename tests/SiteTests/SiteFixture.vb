@@ -5,6 +5,8 @@ Public Class SiteFixture
     Implements IDisposable
 
     Public ReadOnly Top As String = FindTop()
+    ' Beside a site the developer may have started on 8080.
+    Public Const Port As String = "8180"
     Public ReadOnly BaseUrl As String
     Private ReadOnly site As Process
 
@@ -13,6 +15,7 @@ Public Class SiteFixture
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         info.EnvironmentVariables("SKIP_BUILD") = "1"
+        info.EnvironmentVariables("SITE_PORT") = Port
         site = Process.Start(info)
         Dim line As String = site.StandardOutput.ReadLine()
         Do Until line Is Nothing OrElse line.StartsWith("Site running")
@@ -24,9 +27,17 @@ Public Class SiteFixture
 
     Public ReadOnly Property MailFolder As String
         Get
-            Return Path.Combine(Top, "out", "run", "mail", "new")
+            Return Path.Combine(Top, "out", "run-" & Port, "mail", "new")
         End Get
     End Property
+
+    ' Sets an appSettings value of the running site; the site restarts with it.
+    Public Sub SetAppSetting(ByVal key As String, ByVal value As String)
+        Dim config As String = Path.Combine(Top, "out", "run-" & Port, "site", "web.config")
+        Dim text As String = File.ReadAllText(config)
+        File.WriteAllText(config, System.Text.RegularExpressions.Regex.Replace(text, "key=""" & key & """ value=""[^""]*""", "key=""" & key & """ value=""" & value & """"))
+        Threading.Thread.Sleep(1000)
+    End Sub
 
     Private Shared Function FindTop() As String
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
