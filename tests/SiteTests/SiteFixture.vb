@@ -5,8 +5,8 @@ Public Class SiteFixture
     Implements IDisposable
 
     Public ReadOnly Top As String = FindTop()
-    ' Beside a site the developer may have started on 8080.
-    Public Const Port As String = "8180"
+    ' Beside a site the developer may have started on 8080 (SITE_TEST_PORT moves it).
+    Public Shared ReadOnly Port As String = If(Environment.GetEnvironmentVariable("SITE_TEST_PORT"), "8180")
     Public ReadOnly BaseUrl As String
     Private ReadOnly site As Process
 
