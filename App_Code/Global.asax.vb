@@ -35,7 +35,9 @@ Namespace ASP
                     For Each parameters As ParameterCollection In {source.SelectParameters, source.InsertParameters, source.UpdateParameters, source.DeleteParameters, source.FilterParameters}
                     Next
                 End If
-                MakeParameterCollections(child)
+                ' Only children that already hold controls: asking a GridView for its Controls
+                ' would build its rows before its view state is loaded, and they would stay empty.
+                If child.HasControls() Then MakeParameterCollections(child)
             Next
         End Sub
     End Class

@@ -27,6 +27,7 @@ AjaxControlToolkit.define('ModalPopupBehavior',
         this._background.className = this._backgroundCssClass || '';
         this._background.style.cssText = 'display:none;position:fixed;left:0;top:0;width:100%;height:100%;z-index:10000;';
         this._popup.parentNode.insertBefore(this._background, this._popup);
+        this._popup.style.display = 'none';
         if (this._dropShadow) this._popup.style.boxShadow = '5px 5px 8px #666';
         var hook = function (id, script) {
             var control = id ? $get(id) : null;
