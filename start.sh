@@ -12,7 +12,7 @@ fcgi_port=9000 sql_port=14330 smtp_port=2525
 [ -z "${SITE_PORT:-}" ] || { run=$run-$port fcgi_port=$((port + 1)) sql_port=$((port + 2)) smtp_port=$((port + 3)); }
 [ "${SKIP_BUILD:-}" = 1 ] || dotnet build "$top/Portal.slnx" -nologo -v q >&2
 rm -rf "$run"
-mkdir -p "$run/mail" "$run/nginx"
+mkdir -p "$run/mail/new" "$run/mail/cur" "$run/mail/tmp" "$run/nginx"
 cp -r "$top/out/site" "$run/site"
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null; wait 2>/dev/null' EXIT

@@ -35,10 +35,18 @@ Namespace ASP
                     For Each parameters As ParameterCollection In {source.SelectParameters, source.InsertParameters, source.UpdateParameters, source.DeleteParameters, source.FilterParameters}
                     Next
                 End If
+                ' Mono's GridView binds its data again when a row is selected, where ASP.NET keeps
+                ' the rows it has (the pages set up their data sources on the first load only).
+                Dim grid As GridView = TryCast(child, GridView)
+                If grid IsNot Nothing Then AddHandler grid.SelectedIndexChanged, AddressOf KeepRows
                 ' Only children that already hold controls: asking a GridView for its Controls
                 ' would build its rows before its view state is loaded, and they would stay empty.
                 If child.HasControls() Then MakeParameterCollections(child)
             Next
+        End Sub
+
+        Private Shared Sub KeepRows(ByVal sender As Object, ByVal e As EventArgs)
+            GetType(BaseDataBoundControl).GetProperty("RequiresDataBinding", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(sender, False, Nothing)
         End Sub
     End Class
 End Namespace

@@ -67,8 +67,8 @@ Public Class clsUtilities
 
     ' The tax on dblAmount under strTaxCode for tax category strTaxCateg: one column per tax line
     ' of the code (TAX_COD_LIN, company catalog), taking the line's row for the category, else its
-    ' "*" row. Row 0 the tax amount, 1 the tax authority, 2 its description, 3 the percent. Without
-    ' a tax code or lines, one column with amount 0.
+    ' "*" row. Row 0 the tax amount (to the cent), 1 the tax authority, 2 its description, 3 the
+    ' percent. Without a tax code or lines, one column with amount 0.
     Public Shared Function CalcTaxAmts(ByVal dblAmount As Double, ByVal strTaxCode As String, ByVal strTaxCateg As String) As String(,)
         Dim lines As New List(Of DataRow)
         If strTaxCode > "" Then
@@ -83,7 +83,8 @@ Public Class clsUtilities
         Dim taxes(3, Math.Max(lines.Count, 1) - 1) As String
         taxes(0, 0) = "0"
         For i As Integer = 0 To lines.Count - 1
-            taxes(0, i) = (dblAmount * CDbl(lines(i)("TAX_PCT")) / 100).ToString(CultureInfo.InvariantCulture)
+            ' In cents, a half cent up: in binary fractions 145 at 1.5% (2.175) would round down.
+            taxes(0, i) = Math.Round(CDec(dblAmount) * CDec(lines(i)("TAX_PCT")) / 100, 2, MidpointRounding.AwayFromZero).ToString(CultureInfo.InvariantCulture)
             taxes(1, i) = lines(i)("AUTH_COD") & ""
             taxes(2, i) = lines(i)("DESCR") & ""
             taxes(3, i) = CDbl(lines(i)("TAX_PCT")).ToString(CultureInfo.InvariantCulture)
