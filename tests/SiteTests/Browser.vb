@@ -15,10 +15,12 @@ Public Class Browser
     Public Property Url As Uri
     Public Property Html As String
     Public Property Doc As HtmlDocument
+    ' The session's cookies, for a request the browser cannot follow (a redirect to tel:).
+    Public ReadOnly Property Cookies As New CookieContainer()
 
     Public Sub New(ByVal site As SiteFixture)
         baseUrl = New Uri(site.BaseUrl)
-        client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+        client = New HttpClient(New HttpClientHandler With {.CookieContainer = Cookies})
         client.Timeout = TimeSpan.FromMinutes(2)
     End Sub
 
@@ -51,6 +53,9 @@ Public Class Browser
             Dim name As String = node.GetAttributeValue("name", "")
             If name = id OrElse name.EndsWith("$" & id) Then Return name
         Next
+        ' A grid or a link has no name: the one its __doPostBack calls give.
+        Dim target As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(WebUtility.HtmlDecode(Html), "__doPostBack\('([^']*\$" & System.Text.RegularExpressions.Regex.Escape(id) & ")'")
+        If target.Success Then Return target.Groups(1).Value
         Throw New Exception("no control " & id & " on " & Url.ToString())
     End Function
 
