@@ -12,7 +12,7 @@ fcgi_port=9000 sql_port=14330 smtp_port=2525
 [ -z "${SITE_PORT:-}" ] || { run=$run-$port fcgi_port=$((port + 1)) sql_port=$((port + 2)) smtp_port=$((port + 3)); }
 [ "${SKIP_BUILD:-}" = 1 ] || dotnet build "$top/Portal.slnx" -nologo -v q >&2
 rm -rf "$run"
-mkdir -p "$run/mail" "$run/nginx"
+mkdir -p "$run/mail/new" "$run/mail/cur" "$run/mail/tmp" "$run/nginx"
 cp -r "$top/out/site" "$run/site"
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null; wait 2>/dev/null' EXIT
@@ -46,8 +46,9 @@ sed -e "s|@RUN@|$run|g" -e "s|@SITE@|$run/site|g" -e "s|@PORT@|$port|g" -e "s|@F
 nginx -c "$run/nginx/nginx.conf" &
 pids+=($!)
 
+# Waits for Mono through a static file: a page would start a session, which counts as a user.
 for _ in $(seq 300); do
-  curl -s -o /dev/null "http://127.0.0.1:$port/Default.aspx" && break; sleep 0.2
+  curl -sf -o /dev/null "http://127.0.0.1:$port/TopBannerImage.jpg" && break; sleep 0.2
 done
 echo "Site running: open http://127.0.0.1:$port/Default.aspx"
 wait
