@@ -51,6 +51,10 @@ Public Class Browser
             Dim name As String = node.GetAttributeValue("name", "")
             If name = id OrElse name.EndsWith("$" & id) Then Return name
         Next
+        ' A control that posts back only through __doPostBack (a GridView) has no name.
+        For Each target As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(WebUtility.HtmlDecode(Html), "__doPostBack\(\\?'([^'\\]+)")
+            If target.Groups(1).Value.EndsWith("$" & id) Then Return target.Groups(1).Value
+        Next
         Throw New Exception("no control " & id & " on " & Url.ToString())
     End Function
 
