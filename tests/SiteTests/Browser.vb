@@ -53,9 +53,10 @@ Public Class Browser
             Dim name As String = node.GetAttributeValue("name", "")
             If name = id OrElse name.EndsWith("$" & id) Then Return name
         Next
-        ' A grid or a link has no name: the one its __doPostBack calls give.
-        Dim target As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(WebUtility.HtmlDecode(Html), "__doPostBack\('([^']*\$" & System.Text.RegularExpressions.Regex.Escape(id) & ")'")
-        If target.Success Then Return target.Groups(1).Value
+        ' A control that posts back only through __doPostBack (a GridView) has no name.
+        For Each target As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(WebUtility.HtmlDecode(Html), "__doPostBack\(\\?'([^'\\]+)")
+            If target.Groups(1).Value.EndsWith("$" & id) Then Return target.Groups(1).Value
+        Next
         Throw New Exception("no control " & id & " on " & Url.ToString())
     End Function
 
