@@ -23,6 +23,8 @@ Namespace ASP
         ' Mono's SqlDataSource reloads the view state of parameters that a page added in code
         ' before it has made their collections, and fails on the postback. Making them once the
         ' controls are initialized lets the pages' SelectParameters.Add work as it does on .NET.
+        ' The walk leaves alone controls with no children yet: asking a GridView for its Controls
+        ' this early builds it empty before its view state, which then lands on the rows it binds.
         Protected Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
             Dim page As Page = TryCast(Context.Handler, Page)
             If page IsNot Nothing Then AddHandler page.InitComplete, Sub() MakeParameterCollections(page)
@@ -35,7 +37,7 @@ Namespace ASP
                     For Each parameters As ParameterCollection In {source.SelectParameters, source.InsertParameters, source.UpdateParameters, source.DeleteParameters, source.FilterParameters}
                     Next
                 End If
-                MakeParameterCollections(child)
+                If child.HasControls() Then MakeParameterCollections(child)
             Next
         End Sub
     End Class
