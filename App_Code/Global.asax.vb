@@ -37,8 +37,20 @@ Namespace ASP
                     For Each parameters As ParameterCollection In {source.SelectParameters, source.InsertParameters, source.UpdateParameters, source.DeleteParameters, source.FilterParameters}
                     Next
                 End If
+                Dim grid As GridView = TryCast(child, GridView)
+                If grid IsNot Nothing Then AddHandler grid.SelectedIndexChanged, AddressOf KeepRowsOnSelect
+                ' Mono validates the page when any text box with CausesValidation changed; .NET only
+                ' when an AutoPostBack box posts back.
+                Dim box As TextBox = TryCast(child, TextBox)
+                If box IsNot Nothing AndAlso Not box.AutoPostBack Then box.CausesValidation = False
                 If child.HasControls() Then MakeParameterCollections(child)
             Next
+        End Sub
+
+        ' Mono's GridView binds its rows again when one is selected; .NET only marks the row, and
+        ' the pages set up their data sources only where they bind.
+        Private Shared Sub KeepRowsOnSelect(ByVal sender As Object, ByVal e As EventArgs)
+            GetType(BaseDataBoundControl).GetProperty("RequiresDataBinding", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(sender, False)
         End Sub
     End Class
 End Namespace
