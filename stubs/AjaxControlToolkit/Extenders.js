@@ -42,6 +42,7 @@ AjaxControlToolkit.define('ModalPopupBehavior',
         if (target !== this._popup && target.type !== 'hidden') {
             $addHandler(target, 'click', function (e) { e.preventDefault(); me.show(); });
         }
+        this._popup.style.display = 'none';
         if (this._shown) this.show();
     },
     show: function () {

@@ -30,7 +30,7 @@ Namespace ASP
             writer.Write(txtDeviceType.ClientID)
             writer.Write("').value = 'phone';" & vbCrLf & "        }" & vbCrLf & "        if (window.innerWidth < 440) {" & vbCrLf & "            document.getElementById('")
             writer.Write(txtDeviceType.ClientID)
-            writer.Write("').value = 'phone';" & vbCrLf & "            }" & vbCrLf & "        }" & vbCrLf & "  " & vbCrLf & "    </script>" & vbCrLf & vbCrLf)
+            writer.Write("').value = 'phone';" & vbCrLf & "            }" & vbCrLf & "        }" & vbCrLf & "        function onItemLookupOk() {" & vbCrLf & "        }" & vbCrLf & "  " & vbCrLf & "    </script>" & vbCrLf & vbCrLf)
         End Sub
 
         Private Function BuildModalPopupExtender1() As ModalPopupExtender
@@ -1484,7 +1484,7 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
             Dim addNewShadow As DropShadowExtender = BuildCmdAddNewDropShadowExtender()
             parser.AddParsedSubObject(addNewShadow)
-            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "           " & vbCrLf & "            "))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "           " & vbCrLf & "    <table cellpadding=""4"" cellspacing=""3"" class=""style1"" style=""border-style: none;"">" & vbCrLf & "        <tr>" & vbCrLf & "            <td class=""style10"">" & vbCrLf & "            "))
             Dim itemLookupField As HiddenField = BuildHfForItemLookup()
             parser.AddParsedSubObject(itemLookupField)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
@@ -1499,7 +1499,7 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "             <div style=""display: none"">" & vbCrLf & "    " & vbCrLf & "    "))
             Dim deviceTypeBox As TextBox = BuildTxtDeviceType()
             parser.AddParsedSubObject(deviceTypeBox)
-            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "             </div>" & vbCrLf & "                "))
             Dim locLookupField As HiddenField = BuildHfForLocLookup()
             parser.AddParsedSubObject(locLookupField)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            </td>" & vbCrLf & "            <td class=""style18"">" & vbCrLf & "                Description</td>" & vbCrLf & "            <td class=""style17"">" & vbCrLf & "                "))
