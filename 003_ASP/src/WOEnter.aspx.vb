@@ -289,7 +289,7 @@ Partial Public Class WOEnter
     Protected Sub GridView2_Sorting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewSortEventArgs) Handles GridView2.Sorting
         SqlDataSource2.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
         If Session("Platform") = "PBS" Then
-            SqlDataSource2.SelectCommand = "SELECT [ITEM_NO], [ITEM_DESC_1] as [DESCR], [ITEM_PROD_CAT] as [CATEG_COD], [ITEM_PRC_1] as [PRC_1] FROM [ITMFIL00]"
+            SqlDataSource2.SelectCommand = "SELECT DISTINCT [CUST_NO], [CUST_NAM] as [NAM], [PRIMARY_PHONE] as [PHONE_1] FROM [CUSFIL00]"
         End If
         txtItemLookupCustNo.Text = ""
         txtCustookupName.Text = ""
