@@ -115,6 +115,7 @@ Partial Public Class WOEnter
                 End If
             End If
         End If
+        Session("bolSaveButtonClicked") = ""
 
     End Sub
     Protected Sub SaveWO()
