@@ -46,8 +46,9 @@ sed -e "s|@RUN@|$run|g" -e "s|@SITE@|$run/site|g" -e "s|@PORT@|$port|g" -e "s|@F
 nginx -c "$run/nginx/nginx.conf" &
 pids+=($!)
 
+# Waits on a static file: a page would open a session, which the demonstration's one-user count keeps.
 for _ in $(seq 300); do
-  curl -s -o /dev/null "http://127.0.0.1:$port/Default.aspx" && break; sleep 0.2
+  curl -sf -o /dev/null "http://127.0.0.1:$port/signature.js" && break; sleep 0.2
 done
 echo "Site running: open http://127.0.0.1:$port/Default.aspx"
 wait

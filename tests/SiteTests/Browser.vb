@@ -51,6 +51,10 @@ Public Class Browser
             Dim name As String = node.GetAttributeValue("name", "")
             If name = id OrElse name.EndsWith("$" & id) Then Return name
         Next
+        ' Grids and links have no name: their __doPostBack target (GridView1, GridView2$ctl03$LKBConfirme0).
+        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(WebUtility.HtmlDecode(Html), "__doPostBack\('([^']+)'")
+            If m.Groups(1).Value = id OrElse m.Groups(1).Value.EndsWith("$" & id) Then Return m.Groups(1).Value
+        Next
         Throw New Exception("no control " & id & " on " & Url.ToString())
     End Function
 
@@ -64,7 +68,8 @@ Public Class Browser
                     Dim chosen As HtmlNode = If(node.SelectSingleNode("option[@selected]"), node.SelectSingleNode("option"))
                     If chosen IsNot Nothing Then values(name) = WebUtility.HtmlDecode(chosen.GetAttributeValue("value", chosen.InnerText))
                 Case "textarea"
-                    values(name) = WebUtility.HtmlDecode(node.InnerText)
+                    ' A browser drops the line break that follows <textarea>.
+                    values(name) = System.Text.RegularExpressions.Regex.Replace(WebUtility.HtmlDecode(node.InnerText), "^\r?\n", "")
                 Case Else
                     Select Case node.GetAttributeValue("type", "text").ToLower()
                         Case "submit", "button", "image", "file"
@@ -78,18 +83,24 @@ Public Class Browser
         Return values
     End Function
 
-    ' Posts the form back with the given fields (by ID) set, as a click on the button with this ID.
+    ' Posts the form back with the given fields (by ID) set, as a click on the button (or image button) with this ID.
     Public Function Click(ByVal button As String, ParamArray fields As String()) As Browser
         Dim values As Dictionary(Of String, String) = Filled(fields)
         Dim node As HtmlNode = Doc.DocumentNode.SelectSingleNode("//input[@name='" & NameOf_(button) & "']")
-        values(node.GetAttributeValue("name", "")) = WebUtility.HtmlDecode(node.GetAttributeValue("value", ""))
+        Dim name As String = node.GetAttributeValue("name", "")
+        If node.GetAttributeValue("type", "") = "image" Then
+            values(name & ".x") = "1" : values(name & ".y") = "1"
+        Else
+            values(name) = WebUtility.HtmlDecode(node.GetAttributeValue("value", ""))
+        End If
         Return Post(values)
     End Function
 
-    ' Posts the form back as __doPostBack(target, argument) does (links, grid commands, AutoPostBack).
+    ' Posts the form back as __doPostBack(target, argument) does (links, grid commands, AutoPostBack;
+    ' an empty target as a script's __doPostBack('', '')).
     Public Function PostBack(ByVal target As String, ByVal argument As String, ParamArray fields As String()) As Browser
         Dim values As Dictionary(Of String, String) = Filled(fields)
-        values("__EVENTTARGET") = NameOf_(target)
+        values("__EVENTTARGET") = If(target = "", "", NameOf_(target))
         values("__EVENTARGUMENT") = argument
         Return Post(values)
     End Function

@@ -1,0 +1,105 @@
+' Jobs 17-18 (../shared/notes/jobs.md): the parts of a task (part 003 WOParts), reached through
+' the work order's details page.
+<Collection("site")>
+Public Class PartsTests
+    Private ReadOnly site As SiteFixture
+
+    Public Sub New(ByVal site As SiteFixture)
+        Me.site = site
+    End Sub
+
+    ' Work order 1005 belongs to C1001, a contract customer: parts at 10% off price 1.
+    Private Function OpenParts(ByVal b As Browser) As Browser
+        Return WorkOrders.Open(b, "ALAN", "alan1", "1005", 1, "ButtonParts")
+    End Function
+
+    <Fact>
+    Public Sub AddsAPartThroughTheItemLookupAtTheCustomersPrice()
+        Using b As New Browser(site)
+            OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "cap")
+            Assert.Equal({"CAP-35-5"}, WorkOrders.Column(b, "GridView2", 1))
+            b.PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+            Assert.Equal("RUN CAPACITOR 35/5 MFD", b.Text("txtDesc"))
+            Assert.Equal("MAIN", b.Text("txtLocation"))
+            Assert.Equal(21.6, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+            Assert.Null(b.Doc.DocumentNode.SelectSingleNode("//div[contains(@style, 'display: none')]//*[contains(@id, 'txtDesc')]"))
+            b.Click("ButtonSavePart")
+            Assert.Equal("21.60", WorkOrders.Column(b, "GridView1", 5)(WorkOrders.Column(b, "GridView1", 2).IndexOf("CAP-35-5")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PricesTheFirstPartOfANewWorkOrderForItsCustomer()
+        Using b As New Browser(site)
+            b.LogIn("ALAN", "alan1").Click("btnAddNewWO")
+            b.PostBack(WorkOrders.InRow(b, "GridView2", 1, "C1001", "LKBConfirme0"), "").Click("OkButton").Click("ButtonSavePart", "txtTaskName", "FILTERS")
+            Dim wo As String = b.Text("lblWOCreatedMsg").Split(" "c)(2)
+            b.Click("OkWOButton").PostBack("", "", "HiddenFieldOpt", "1")
+            b.PostBack("GridView1", "WODetail$" & WorkOrders.Column(b, "GridView1", 1).IndexOf(wo)).Click("ButtonParts")
+            b.Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "cap").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+            Assert.Equal(21.6, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChoosesALocationThroughItsLookupSavesAndDeletesAPart()
+        Using b As New Browser(site)
+            OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "flt")
+            b.PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton").Click("btnLookupWhse")
+            b.PostBack(WorkOrders.InRow(b, "GridView3", 1, "VAN2", "LKBConfirme1"), "").Click("OkLocButton")
+            Assert.Equal("VAN2", b.Text("txtLocation"))
+            b.Click("ButtonSavePart", "txtQtyUsed", "3")
+            b.PostBack(WorkOrders.InRow(b, "GridView1", 2, "FLT-1620", "LKBConfirme"), "")
+            Assert.Equal("VAN2", b.Text("txtLocation"))
+            Assert.Equal("3.00", b.Text("txtQtyUsed"))
+            b.Click(WorkOrders.InRow(b, "GridView1", 2, "FLT-1620", "deleteButton"))
+            Assert.DoesNotContain("FLT-1620", WorkOrders.Column(b, "GridView1", 2))
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("nope", "MAIN", "CustomValidator1", "Item # not found")>
+    <InlineData("flt-1620", "ZZZ", "CustomValidator2", "Location not found")>
+    Public Sub RefusesAnUnknownItemOrLocation(ByVal item As String, ByVal location As String, ByVal validator As String, ByVal message As String)
+        Using b As New Browser(site)
+            OpenParts(b).Click("cmdAddNew").PostBack("txtItem", "", "txtItem", item, "txtLocation", location)
+            Assert.Equal(message, b.Text(validator))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheDemonstrationStopsAtThreePartsATask()
+        Using b As New Browser(site)
+            WorkOrders.Open(b, "BETH", "beth1", "1004", 0, "ButtonParts")
+            For i As Integer = 0 To 2
+                b.Click("cmdAddNew").PostBack("GridView2$ctl0" & (i + 2) & "$LKBConfirme0", "").Click("OkButton").Click("ButtonSavePart")
+            Next
+            Assert.Equal(3, WorkOrders.Column(b, "GridView1", 1).Count)
+            b.Click("cmdAddNew")
+            Assert.Contains("Demonstration system limitation of 3 parts reached.", b.Html)
+            Assert.Equal(3, WorkOrders.Column(b, "GridView1", 1).Count)
+        End Using
+    End Sub
+
+    ' PBS and GP list items and locations from their own tables and price at the list price.
+    <Theory>
+    <InlineData("PBS")>
+    <InlineData("GP")>
+    Public Sub LooksUpItemsAndLocationsInTheBackOfficeTables(ByVal platform As String)
+        site.SetAppSetting("Platform", platform)
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupDescr", "belt")
+                Assert.Equal({"BELT-A42"}, WorkOrders.Column(b, "GridView2", 1))
+                b.PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+                Assert.Equal(12.75, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+                b.Click("btnLookupWhse").Click("BtnLocSearch", "txtLocLookupDescr", "van")
+                Assert.Equal({"VAN2", "VAN3"}, WorkOrders.Column(b, "GridView3", 1))
+                b.PostBack("txtItem", "", "txtItem", "belt-a42", "txtLocation", "QQQ")
+                Assert.Equal("Location not found", b.Text("CustomValidator2"))
+            End Using
+        Finally
+            site.SetAppSetting("Platform", "CP")
+        End Try
+    End Sub
+End Class
