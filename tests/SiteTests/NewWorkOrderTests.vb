@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ' Job 8 (../shared/notes/jobs.md): entering a new work order (part 003 WOEnter).
 <Collection("site")>
 Public Class NewWorkOrderTests
@@ -20,7 +18,7 @@ Public Class NewWorkOrderTests
             b.PostBack(WorkOrders.InRow(b, "GridView3", 1, "NOHEAT", "LKBConfirme1"), "").Click("OkLocButton")
             Assert.Equal("NO HEAT", b.Text("txtTaskName"))
             b.Click("ButtonSavePart", "txtEqpSerial", "BL4-7781", "txtNoteText", "Boiler room key at the front desk.")
-            Dim wo As String = Regex.Match(b.Text("lblWOCreatedMsg"), "^Work order (\d+) has been submitted\.$").Groups(1).Value
+            Dim wo As String = System.Text.RegularExpressions.Regex.Match(b.Text("lblWOCreatedMsg"), "^Work order (\d+) has been submitted\.$").Groups(1).Value
             b.Click("OkWOButton").PostBack("", "", "HiddenFieldOpt", "1")
             Assert.Contains(wo, WorkOrders.Column(b, "GridView1", 1))
             b.PostBack("GridView1", "WODetail$" & WorkOrders.Column(b, "GridView1", 1).IndexOf(wo))

@@ -22,7 +22,9 @@ Public Class PartsTests
             Assert.Equal("RUN CAPACITOR 35/5 MFD", b.Text("txtDesc"))
             Assert.Equal("MAIN", b.Text("txtLocation"))
             Assert.Equal(21.6, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
-            Assert.Null(b.Doc.DocumentNode.SelectSingleNode("//div[contains(@style, 'display: none')]//*[contains(@id, 'txtDesc')]"))
+            For Each tag As String In {"div", "table"} ' the detail fields are not left inside the hidden div
+                Assert.Equal(System.Text.RegularExpressions.Regex.Matches(b.Html, "<" & tag & "\b").Count, System.Text.RegularExpressions.Regex.Matches(b.Html, "</" & tag & ">").Count)
+            Next
             b.Click("ButtonSavePart")
             Assert.Equal("21.60", WorkOrders.Column(b, "GridView1", 5)(WorkOrders.Column(b, "GridView1", 2).IndexOf("CAP-35-5")))
         End Using

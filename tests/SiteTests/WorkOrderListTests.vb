@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports HtmlAgilityPack
-
 ' Jobs 5-7 (../shared/notes/jobs.md): the work order list (part 003 WOList).
 <Collection("site")>
 Public Class WorkOrderListTests
@@ -23,10 +20,10 @@ Public Class WorkOrderListTests
             Dim numbers As List(Of String) = WorkOrders.Column(b, "GridView1", 1)
             Assert.Equal(numbers.OrderBy(Function(n) n).ToList(), numbers)
             ' 1003 was scheduled 60 days back; the demonstration ends the range a month back.
-            b.PostBack("txtTimeSpan_Start", "", "txtTimeSpan_Start", Today.AddDays(-50).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture))
+            b.PostBack("txtTimeSpan_Start", "", "txtTimeSpan_Start", Today.AddDays(-50).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture))
             Assert.DoesNotContain("1003", WorkOrders.Column(b, "GridView1", 1))
-            b.PostBack("txtTimeSpan_End", "", "txtTimeSpan_End", Today.AddDays(30).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture))
-            Assert.Equal(Today.AddMonths(-1), Date.Parse(b.Text("txtTimeSpan_End"), CultureInfo.InvariantCulture))
+            b.PostBack("txtTimeSpan_End", "", "txtTimeSpan_End", Today.AddDays(30).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture))
+            Assert.Equal(Today.AddMonths(-1), Date.Parse(b.Text("txtTimeSpan_End"), Globalization.CultureInfo.InvariantCulture))
         End Using
     End Sub
 
@@ -69,7 +66,7 @@ End Class
 Public Module WorkOrders
     ' The texts of one column of a grid's data rows.
     Public Function Column(ByVal b As Browser, ByVal grid As String, ByVal index As Integer) As List(Of String)
-        Dim rows As HtmlNodeCollection = b.Doc.DocumentNode.SelectNodes("//table[@id='ctl00_ContentPlaceHolder1_" & grid & "']/tr[count(td) > " & index & "]")
+        Dim rows As HtmlAgilityPack.HtmlNodeCollection = b.Doc.DocumentNode.SelectNodes("//table[@id='ctl00_ContentPlaceHolder1_" & grid & "']/tr[count(td) > " & index & "]")
         If rows Is Nothing Then Return New List(Of String)
         Return rows.Select(Function(r) Net.WebUtility.HtmlDecode(r.SelectNodes("td")(index).InnerText).Trim()).ToList()
     End Function
