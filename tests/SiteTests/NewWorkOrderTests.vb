@@ -24,6 +24,7 @@ Public Class NewWorkOrderTests
             b.PostBack("GridView1", "WODetail$" & WorkOrders.Column(b, "GridView1", 1).IndexOf(wo))
             Assert.Contains("NO HEAT", b.Html)
             Assert.Contains("BL4-7781", b.Html)
+            Assert.Equal({"Boiler room key at the front d"}, WorkOrders.Column(b.Click("ButtonNotes"), "GridView1", 2))
         End Using
     End Sub
 
