@@ -20,15 +20,18 @@ Namespace ASP
             Application.UnLock()
         End Sub
 
-        ' Mono's SqlDataSource reloads the view state of parameters that a page added in code
-        ' before it has made their collections, and fails on the postback. Making them once the
-        ' controls are initialized lets the pages' SelectParameters.Add work as it does on .NET.
+        ' Where Mono's Web Forms differ from .NET's, each page's controls are set, once they are
+        ' initialized, to work as on .NET. Mono's SqlDataSource reloads the view state of
+        ' parameters that a page added in code before it has made their collections, and fails on
+        ' the postback: they are made here, so the pages' SelectParameters.Add works.
+        ' The walk leaves alone controls with no children yet: asking a GridView for its Controls
+        ' this early builds it empty before its view state, which then lands on the rows it binds.
         Protected Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
             Dim page As Page = TryCast(Context.Handler, Page)
-            If page IsNot Nothing Then AddHandler page.InitComplete, Sub() MakeParameterCollections(page)
+            If page IsNot Nothing Then AddHandler page.InitComplete, Sub() AdaptToMono(page)
         End Sub
 
-        Private Shared Sub MakeParameterCollections(ByVal parent As Control)
+        Private Shared Sub AdaptToMono(ByVal parent As Control)
             For Each child As Control In parent.Controls
                 Dim source As SqlDataSource = TryCast(child, SqlDataSource)
                 If source IsNot Nothing Then
@@ -39,9 +42,13 @@ Namespace ASP
                 ' the rows it has (the pages set up their data sources on the first load only).
                 Dim grid As GridView = TryCast(child, GridView)
                 If grid IsNot Nothing Then AddHandler grid.SelectedIndexChanged, AddressOf KeepRows
+                ' Mono validates the page when any text box with CausesValidation changed; .NET only
+                ' when an AutoPostBack box posts back.
+                Dim box As TextBox = TryCast(child, TextBox)
+                If box IsNot Nothing AndAlso Not box.AutoPostBack Then box.CausesValidation = False
                 ' Only children that already hold controls: asking a GridView for its Controls
                 ' would build its rows before its view state is loaded, and they would stay empty.
-                If child.HasControls() Then MakeParameterCollections(child)
+                If child.HasControls() Then AdaptToMono(child)
             Next
         End Sub
 
