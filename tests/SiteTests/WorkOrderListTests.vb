@@ -20,10 +20,10 @@ Public Class WorkOrderListTests
             Dim numbers As List(Of String) = WorkOrders.Column(b, "GridView1", 1)
             Assert.Equal(numbers.OrderBy(Function(n) n).ToList(), numbers)
             ' 1003 was scheduled 60 days back; the demonstration ends the range a month back.
-            b.PostBack("txtTimeSpan_Start", "", "txtTimeSpan_Start", Today.AddDays(-50).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture))
+            b.PostBack("txtTimeSpan_Start", "", "txtTimeSpan_Start", Date.Today.AddDays(-50).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture))
             Assert.DoesNotContain("1003", WorkOrders.Column(b, "GridView1", 1))
-            b.PostBack("txtTimeSpan_End", "", "txtTimeSpan_End", Today.AddDays(30).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture))
-            Assert.Equal(Today.AddMonths(-1), Date.Parse(b.Text("txtTimeSpan_End"), Globalization.CultureInfo.InvariantCulture))
+            b.PostBack("txtTimeSpan_End", "", "txtTimeSpan_End", Date.Today.AddDays(30).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture))
+            Assert.Equal(Date.Today.AddMonths(-1), Date.Parse(b.Text("txtTimeSpan_End"), Globalization.CultureInfo.InvariantCulture))
         End Using
     End Sub
 
