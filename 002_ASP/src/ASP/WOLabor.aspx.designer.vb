@@ -1276,7 +1276,7 @@ Public Class wolabor_aspx
         ctrl.AlternateText = "Predef Note"
         ctrl.BackColor = System.Drawing.Color.FromArgb(213, 240, 244)
         ctrl.Height = New Unit(40, UnitType.Pixel)
-        ctrl.ImageUrl = "~/images/Document.ico"
+        ctrl.ImageUrl = "~/Images/Document.ico"
         ctrl.OnClientClick = "SetMobileSize(); return true;"
         DirectCast(ctrl, IAttributeAccessor).SetAttribute("style", "margin-left: 0px; text-align: right;")
         ctrl.ToolTip = "Apply predefined note"
