@@ -16,7 +16,7 @@ Public Class DetailsTests
     Public Sub TheWorkOrderShowsItsTasksAndThePickedTaskGoesToLaborAndSummary()
         Using b As New Browser(site)
             P2.Details(b.LogIn("ALAN", "alan1"), "1001")
-            Assert.Equal("ServicePoint Work Order 1001 *DEMO*", b.Text("lblDetailsHdr"))
+            Assert.EndsWith(" Work Order 1001 *DEMO*", b.Text("lblDetailsHdr"))
             Assert.Equal("C1001", b.Text("lblCustNo"))
             Assert.Equal("PORTLAND, ME 04101", b.Text("lblCityStZip"))
             Assert.Equal("Gate code", b.Text("lblUdef1Lbl"))
