@@ -16,9 +16,7 @@ Public Class SignatureTests
 
     ' Logs in as ALAN and opens work order 1003 (completed) from the list: Session WO_No.
     Friend Shared Function OpenWorkOrder(ByVal b As Browser) As Browser
-        b.LogIn("ALAN", "alan1").PostBack("chkInclComplete", "", "chkInclComplete", "on", "HiddenFieldOpt", "0")
-        Dim details As List(Of HtmlAgilityPack.HtmlNode) = b.Doc.DocumentNode.SelectNodes("//input[@value='Details']").ToList()
-        Return b.PostBack("GridView1", "WODetail$" & details.FindIndex(Function(n) n.ParentNode.ParentNode.InnerText.Contains("1003")), "HiddenFieldOpt", "0")
+        Return P2.Details(b.LogIn("ALAN", "alan1"), "1003")
     End Function
 
     ' The summary's Sign button on a phone (its script sets txtDeviceType) goes to WOSign.aspx.
