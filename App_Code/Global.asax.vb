@@ -29,6 +29,7 @@ Namespace ASP
         Protected Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
             Dim page As Page = TryCast(Context.Handler, Page)
             If page IsNot Nothing Then AddHandler page.InitComplete, Sub() AdaptToMono(page)
+            Request.Browser.Adapters(GetType(TextBox)) = GetType(TextBoxAdapter)
         End Sub
 
         Private Shared Sub AdaptToMono(ByVal parent As Control)
@@ -55,5 +56,18 @@ Namespace ASP
         Private Shared Sub KeepRows(ByVal sender As Object, ByVal e As EventArgs)
             GetType(BaseDataBoundControl).GetProperty("RequiresDataBinding", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(sender, False, Nothing)
         End Sub
+
+        ' Mono's TextBox writes a multi-line box's text after the writer's indent, which a browser
+        ' posts back as part of the text; ASP.NET writes <textarea>, a line break and the text.
+        Private Class TextBoxAdapter
+            Inherits Adapters.ControlAdapter
+
+            Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
+                Dim indent As Integer = writer.Indent
+                writer.Indent = 0
+                MyBase.Render(writer)
+                writer.Indent = indent
+            End Sub
+        End Class
     End Class
 End Namespace

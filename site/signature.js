@@ -43,7 +43,7 @@ function SignaturePad(canvas) {
             return '<path d="M ' + s.map(function (p) { return p[0] + ' ' + p[1]; }).join(' L ') + '" />';
         });
         return '<svg xmlns="http://www.w3.org/2000/svg" width="' + canvas.width + '" height="' + canvas.height +
-            '"><g fill="none" stroke="#000" stroke-width="2" stroke-linecap="round">' + paths.join('') + '</g></svg>';
+            '" viewBox="0 0 ' + canvas.width + ' ' + canvas.height + '"><g fill="none" stroke="#000" stroke-width="2" stroke-linecap="round">' + paths.join('') + '</g></svg>';
     };
     // The drawing on white, as the JPEG it becomes has no transparency.
     this.toPNG = function () {

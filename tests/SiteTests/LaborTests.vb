@@ -94,10 +94,15 @@ Public Class LaborTests
         End Using
     End Sub
 
+    ' An empty new note is not saved; a saved one, opened and saved again as the browser shows
+    ' it, keeps its text.
     <Fact>
     Public Sub ALaborNoteTakesAPredefinedNote()
+        Dim notes As Func(Of DataTable) = Function() P2.Query("SELECT * FROM [WO_LABOR_NOTES] WHERE [WORK_ORDER_NO] = '1001' AND [TASK_SEQ_NO] = 20 AND [LBR_SEQ_NO] = 10")
         Using b As New Browser(site)
             P2.Labor(b.LogIn("ALAN", "alan1"), "1001", 1)
+            b.PostBack("ButtonLaborNote", "").Click("ButtonSaveNote")
+            Assert.Equal(0, notes().Rows.Count)
             b.PostBack("ButtonLaborNote", "")
             Assert.Contains("""popupId"":""ctl00_ContentPlaceHolder1_Panel1"",""shown"":true", b.Html)
             Dim noteId As String = b.Text("txtNoteID")
@@ -109,8 +114,10 @@ Public Class LaborTests
             Assert.Equal(text, b.Text("txtNoteText"))
             b.Click("ButtonSaveNote", "txtNoteText", text & " Belts checked.")
             Assert.Equal("Edit note", b.Text("ButtonLaborNote"))
-            Dim note As DataRow = P2.Query("SELECT * FROM [WO_LABOR_NOTES] WHERE [WORK_ORDER_NO] = '1001' AND [TASK_SEQ_NO] = 20 AND [LBR_SEQ_NO] = 10").Rows(0)
+            Dim note As DataRow = notes().Rows(0)
             Assert.Equal({noteId, "Cleaned condenser and evaporat", text & " Belts checked.", "Y", "N"}, {note("NOTE_ID"), note("DESCRIPTION"), note("NOTE_TEXT"), note("PRT_ON_WO"), note("PRT_ON_INVOICE")})
+            b.PostBack("ButtonLaborNote", "").Click("ButtonSaveNote")
+            Assert.Equal(text & " Belts checked.", notes().Rows(0)("NOTE_TEXT"))
         End Using
     End Sub
 

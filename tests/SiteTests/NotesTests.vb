@@ -17,7 +17,10 @@ Public Class NotesTests
             b.Click("ButtonSaveNote", "txtNoteText", "Relief valve tested and holding at 30 psi.", "chkInvc", "on")
             Assert.Equal("Relief valve tested and holdin", WorkOrders.Column(b, "GridView1", 2).Single())
             b.Click("ImageButtonPredefNote").PostBack(WorkOrders.InRow(b, "GridView3", 1, "FOLLOWUP", "LKBConfirme1"), "").Click("OkLocButton")
-            b.Click("ButtonSaveNote").PostBack("GridView1$ctl02$LKBConfirme", "")
+            ' Saved as the browser shows it, the text is the box's text, nothing added.
+            b.Click("ButtonSaveNote")
+            Assert.Equal("Relief valve tested and holding at 30 psi.Follow-up visit required: parts on order.", P2.Query("SELECT [NOTE_TEXT] FROM [WO_NOTES] WHERE [WORK_ORDER_NO] = '1004' AND [NOTE_ID] = @p0", id).Rows(0)(0))
+            b.PostBack("GridView1$ctl02$LKBConfirme", "")
             Assert.Equal("Relief valve tested and holding at 30 psi.Follow-up visit required: parts on order.", b.Text("txtNoteText"))
             Assert.NotNull(b.Doc.DocumentNode.SelectSingleNode("//input[contains(@id,'chkInvc') and @checked]"))
             b.Click("GridView1$ctl02$deleteButton")
