@@ -300,10 +300,10 @@ Partial Public Class WOLabor
             sqlString = "SELECT [Code], [TECH_RATE_REG], [TECH_RATE_OT], [TECH_RATE_SPEC], [HELP_RATE_REG], [HELP_RATE_OT], [HELP_RATE_SPEC] " &
                         "from [INVOICING_CODE] where [Code] = @Code"
 
-            ' Disposing the DataSet does not clear its tables, so the next fill appends its rows
-            ' to Tables(0) after the technician row. That is why the rates below are read from the
-            ' last row.
+            ' Disposing the DataSet does not clear its tables, so it is cleared and the rates
+            ' below come only from the invoicing code row, if there is one.
             DS.Dispose()
+            DS.Clear()
             sqlComm.CommandText = sqlString
             ' @TechID stays on the command, and the second query does not use it.
             sqlComm.Parameters.AddWithValue("@Code", lblInvcCode.Text)

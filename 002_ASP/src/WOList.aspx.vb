@@ -36,7 +36,7 @@ Partial Class WODetails
                 Dim adapter As New SqlDataAdapter(command)
                 adapter.Fill(ds)
                 If ds.Tables(0).Rows.Count > 0 Then
-                    sAddrFormat = ds.Tables(0).Rows(0).Item("USE_ADDRESS_FORMAT")
+                    sAddrFormat = ds.Tables(0).Rows(0).Item("USE_ADDRESS_FORMAT") & ""
                     ' Appending "" turns a DBNull type into an empty string, and the string
                     ' comparison with " " then hides the row when the type is null, empty or
                     ' blank.

@@ -41,30 +41,14 @@ Partial Class WOSummary
         Dim bolFlatHrs As Boolean
         Dim arrTaxes(,) As String
         Dim arrPartTaxes(,) As String
-        conn.Open()
+        Using conn
+            conn.Open()
 
-        Using conn2 As New SqlConnection(strConnection)
-            ' Session keys are case-insensitive, so WO_No and WO_NO refer to the same value. When
-            ' either is empty, the task query has no filter and the first row returned fills the
-            ' labels.
-            If Session("WO_No") > "" And Session("Task_Seq_No") > "" Then
-                strSQLNext = "SELECT [WORK_ORDER].[Work_Order_No], " _
-            & "[WORK_ORDER].[Customer], " _
-            & "[WORK_ORDER].[SVC_SITE_NAME], " _
-            & "[WORK_ORDER].[TAX_CODE], " _
-            & "[WORK_ORDER].[CONTACT_1_EMAIL], " _
-            & "[WORK_ORDER].[ENTRY_USER], " _
-            & "[WORK_ORDER].[LAST_MAINT_USER], " _
-            & "[WO_TASK].[NAME], " _
-            & "[WO_TASK].[INVOICING_CODE], " _
-            & "[WO_TASK].[MODEL], " _
-            & "[WO_TASK].[SERIAL_NO], " _
-            & "[WO_TASK].[DESCRIPTION], " _
-            & "[WO_TASK].[PROBLEM], " _
-            & "[WORK_ORDER].[TOT_PAYMENTS] " _
-            & "FROM [WO_TASK] LEFT JOIN [WORK_ORDER] ON [WORK_ORDER].[Work_Order_No] = [WO_TASK].[Work_Order_No] WHERE ([WO_TASK].[WORK_ORDER_NO] = @WO_NO and [WO_TASK].[TASK_SEQ_NO] = @TASK_SEQ_NO)"
-            Else
-                strSQLNext = "SELECT [WORK_ORDER].[Work_Order_No], " _
+            Using conn2 As New SqlConnection(strConnection)
+                ' Session keys are case-insensitive, so WO_No and WO_NO refer to the same value.
+                ' With no task number, the work order's first task row fills the labels.
+                If Session("WO_No") > "" And Session("Task_Seq_No") > "" Then
+                    strSQLNext = "SELECT [WORK_ORDER].[Work_Order_No], " _
                 & "[WORK_ORDER].[Customer], " _
                 & "[WORK_ORDER].[SVC_SITE_NAME], " _
                 & "[WORK_ORDER].[TAX_CODE], " _
@@ -78,308 +62,326 @@ Partial Class WOSummary
                 & "[WO_TASK].[DESCRIPTION], " _
                 & "[WO_TASK].[PROBLEM], " _
                 & "[WORK_ORDER].[TOT_PAYMENTS] " _
-                & "FROM [WO_TASK] LEFT JOIN [WORK_ORDER] ON [WORK_ORDER].[Work_Order_No] = [WO_TASK].[Work_Order_No]"
-            End If
-            Dim cmdT As New SqlCommand(strSQLNext, conn2)
-            cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-            cmdT.Parameters.AddWithValue("@TASK_SEQ_NO", Session("Task_Seq_No") & "")
-            Dim dt As New DataTable, sdaT As New SqlDataAdapter(cmdT)
-            sdaT.Fill(dt)
-            If dt.Rows.Count > 0 Then
-                lblCustNo.Text = Convert.ToString(dt.Rows(0)("CUSTOMER"))
-                lblName.Text = Convert.ToString(dt.Rows(0)("SVC_SITE_NAME"))
-                lblTaskName.Text = Convert.ToString(dt.Rows(0)("NAME"))
-                lblInvcCode.Text = Convert.ToString(dt.Rows(0)("INVOICING_CODE"))
-                lblModel.Text = Convert.ToString(dt.Rows(0)("MODEL"))
-                lblSerial.Text = Convert.ToString(dt.Rows(0)("SERIAL_NO"))
-                lblEqpDesc.Text = Convert.ToString(dt.Rows(0)("DESCRIPTION"))
-                lblProblem.Text = Convert.ToString(dt.Rows(0)("PROBLEM"))
-                lblTaxCode.Text = Trim(Convert.ToString(dt.Rows(0)("TAX_CODE")))
-                lblPmntsRcvd.Text = dt.Rows(0)("TOT_PAYMENTS") & ""
-                lblWOContact1Email.Text = Convert.ToString(dt.Rows(0)("CONTACT_1_EMAIL"))
-                lblWOEntryUser.Text = Convert.ToString(dt.Rows(0)("ENTRY_USER"))
-                lblWOLastMaintUser.Text = Convert.ToString(dt.Rows(0)("LAST_MAINT_USER"))
-            End If
+                & "FROM [WO_TASK] LEFT JOIN [WORK_ORDER] ON [WORK_ORDER].[Work_Order_No] = [WO_TASK].[Work_Order_No] WHERE ([WO_TASK].[WORK_ORDER_NO] = @WO_NO and [WO_TASK].[TASK_SEQ_NO] = @TASK_SEQ_NO)"
+                Else
+                    strSQLNext = "SELECT [WORK_ORDER].[Work_Order_No], " _
+                    & "[WORK_ORDER].[Customer], " _
+                    & "[WORK_ORDER].[SVC_SITE_NAME], " _
+                    & "[WORK_ORDER].[TAX_CODE], " _
+                    & "[WORK_ORDER].[CONTACT_1_EMAIL], " _
+                    & "[WORK_ORDER].[ENTRY_USER], " _
+                    & "[WORK_ORDER].[LAST_MAINT_USER], " _
+                    & "[WO_TASK].[NAME], " _
+                    & "[WO_TASK].[INVOICING_CODE], " _
+                    & "[WO_TASK].[MODEL], " _
+                    & "[WO_TASK].[SERIAL_NO], " _
+                    & "[WO_TASK].[DESCRIPTION], " _
+                    & "[WO_TASK].[PROBLEM], " _
+                    & "[WORK_ORDER].[TOT_PAYMENTS] " _
+                    & "FROM [WO_TASK] LEFT JOIN [WORK_ORDER] ON [WORK_ORDER].[Work_Order_No] = [WO_TASK].[Work_Order_No] WHERE ([WO_TASK].[WORK_ORDER_NO] = @WO_NO)"
+                End If
+                Dim cmdT As New SqlCommand(strSQLNext, conn2)
+                cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                cmdT.Parameters.AddWithValue("@TASK_SEQ_NO", Session("Task_Seq_No") & "")
+                Dim dt As New DataTable, sdaT As New SqlDataAdapter(cmdT)
+                sdaT.Fill(dt)
+                If dt.Rows.Count > 0 Then
+                    lblCustNo.Text = Convert.ToString(dt.Rows(0)("CUSTOMER"))
+                    lblName.Text = Convert.ToString(dt.Rows(0)("SVC_SITE_NAME"))
+                    lblTaskName.Text = Convert.ToString(dt.Rows(0)("NAME"))
+                    lblInvcCode.Text = Convert.ToString(dt.Rows(0)("INVOICING_CODE"))
+                    lblModel.Text = Convert.ToString(dt.Rows(0)("MODEL"))
+                    lblSerial.Text = Convert.ToString(dt.Rows(0)("SERIAL_NO"))
+                    lblEqpDesc.Text = Convert.ToString(dt.Rows(0)("DESCRIPTION"))
+                    lblProblem.Text = Convert.ToString(dt.Rows(0)("PROBLEM"))
+                    lblTaxCode.Text = Trim(Convert.ToString(dt.Rows(0)("TAX_CODE")))
+                    lblPmntsRcvd.Text = dt.Rows(0)("TOT_PAYMENTS") & ""
+                    lblWOContact1Email.Text = Convert.ToString(dt.Rows(0)("CONTACT_1_EMAIL"))
+                    lblWOEntryUser.Text = Convert.ToString(dt.Rows(0)("ENTRY_USER"))
+                    lblWOLastMaintUser.Text = Convert.ToString(dt.Rows(0)("LAST_MAINT_USER"))
+                End If
 
-            ' Task 0 with labor 0 is the work-order-level signature row, which UpdateSigNote also
-            ' writes. If there are several rows, the last non-null SIG_DATA wins.
-            strSQLNext = "SELECT [SIG_DATA] FROM [WO_SIGNATURES] WHERE ([WORK_ORDER_NO] = @WO_NO and [TASK_SEQ_NO] = 0  and [LBR_SEQ_NO] = 0)"
-            dt.Clear()
-            cmdT.CommandText = strSQLNext
-            cmdT.Parameters.Clear()
-            cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-            sdaT.Dispose()
-            sdaT.SelectCommand = cmdT
-            sdaT.Fill(dt)
+                ' Task 0 with labor 0 is the work-order-level signature row, which UpdateSigNote also
+                ' writes. If there are several rows, the last non-null SIG_DATA wins. The SVG is
+                ' shown as an image of it, so none of its text becomes part of the page.
+                strSQLNext = "SELECT [SIG_DATA] FROM [WO_SIGNATURES] WHERE ([WORK_ORDER_NO] = @WO_NO and [TASK_SEQ_NO] = 0  and [LBR_SEQ_NO] = 0)"
+                dt.Clear()
+                cmdT.CommandText = strSQLNext
+                cmdT.Parameters.Clear()
+                cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                sdaT.Dispose()
+                sdaT.SelectCommand = cmdT
+                sdaT.Fill(dt)
 
-            If dt.Rows.Count > 0 Then
-                For Each row As DataRow In dt.Rows
-                    If IsDBNull(row("SIG_DATA")) = True Then
-                    Else
-                        lblSig.Text = row("SIG_DATA")
-                    End If
-                Next
-            End If
+                If dt.Rows.Count > 0 Then
+                    For Each row As DataRow In dt.Rows
+                        If IsDBNull(row("SIG_DATA")) = True Then
+                        Else
+                            lblSig.Text = "<img src=""data:image/svg+xml;base64," & Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(row("SIG_DATA"))) & """ />"
+                        End If
+                    Next
+                End If
 
-            'Filling Parts data
+                'Filling Parts data
 
-            lblPtsQty.Text = "0"
-            lblPtsAmt.Text = "0"
-            lblLbrQty.Text = "0"
-            lblLbrAmt.Text = "0"
-            lblAddlQty.Text = "0"
-            lblAddlAmt.Text = "0"
-            lblTaxAmt.Text = "0"
-            lblTotalAmt.Text = "0"
-            lblBalDue.Text = "0"
+                lblPtsQty.Text = "0"
+                lblPtsAmt.Text = "0"
+                lblLbrQty.Text = "0"
+                lblLbrAmt.Text = "0"
+                lblAddlQty.Text = "0"
+                lblAddlAmt.Text = "0"
+                lblTaxAmt.Text = "0"
+                lblTotalAmt.Text = "0"
+                lblBalDue.Text = "0"
 
-            strSQLNext = "SELECT [ITEM_NO], [Qty_Used], [Unit_Price], [IS_TAXABLE] FROM [WO_PARTS] WHERE ([WORK_ORDER_NO] = @WO_NO)"
-            dt.Clear()
-            cmdT.CommandText = strSQLNext
-            cmdT.Parameters.Clear()
-            cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-            sdaT.Dispose()
-            sdaT.SelectCommand = cmdT
-            sdaT.Fill(dt)
+                strSQLNext = "SELECT [ITEM_NO], [Qty_Used], [Unit_Price], [IS_TAXABLE] FROM [WO_PARTS] WHERE ([WORK_ORDER_NO] = @WO_NO)"
+                dt.Clear()
+                cmdT.CommandText = strSQLNext
+                cmdT.Parameters.Clear()
+                cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                sdaT.Dispose()
+                sdaT.SelectCommand = cmdT
+                sdaT.Fill(dt)
 
-            If dt.Rows.Count > 0 Then
-                For Each row As DataRow In dt.Rows
-                    ' Running totals are kept in label text and read back with Val, which stops at
-                    ' the first comma. They must stay unformatted until each loop ends, and
-                    ' lblTotalAmt must stay unformatted until the final formatting below. The
-                    ' count includes part rows with a null quantity or price.
-                    lblPtsQty.Text = Val(lblPtsQty.Text) + 1
-                    'Add to running total for this task/labor seq no.
-                    If IsDBNull(row("Qty_Used")) = False And IsDBNull(row("Unit_Price")) = False Then
-                        lblPtsAmt.Text = Val(lblPtsAmt.Text) + (row("Qty_Used") * row("Unit_Price"))
-                        lblTotalAmt.Text = Val(lblTotalAmt.Text) + (row("Qty_Used") * row("Unit_Price"))
-                        dblDollarsBilled = row("Qty_Used") * row("Unit_Price")
-                        If Convert.ToString(row("IS_TAXABLE")) = "Y" Then
-                            dblPtsDollarsBilledTaxable = dblPtsDollarsBilledTaxable + dblDollarsBilled
-                            strTaxCateg = ""
-                            ' The item's tax category is looked up only on platform "CP"; on other
-                            ' platforms an empty category is passed. The query runs through cmd on
-                            ' the DBName connection.
-                            If Session("Platform") = "CP" Then
-                                strSQLNext = "select ITEM_NO, TAX_CATEG_COD, CATEG_COD, SUBCAT_COD from IM_ITEM where ITEM_NO = @ITEM_NO"
-                                cmd.CommandText = strSQLNext
-                                cmd.Parameters.Clear()
-                                cmd.Parameters.AddWithValue("@ITEM_NO", row("ITEM_NO") & "")
-                                sdaT.Dispose()
-                                sdaT.SelectCommand = cmd
-                                ds.Clear()
-                                sdaT.Fill(ds)
-                                If ds.Tables(0).Rows.Count > 0 Then
-                                    If IsDBNull(ds.Tables(0).Rows(0)("TAX_CATEG_COD")) = False Then
-                                        strTaxCateg = ds.Tables(0).Rows(0)("TAX_CATEG_COD")
+                If dt.Rows.Count > 0 Then
+                    For Each row As DataRow In dt.Rows
+                        ' Running totals are kept in label text and read back with Val, which stops at
+                        ' the first comma. They must stay unformatted until each loop ends, and
+                        ' lblTotalAmt must stay unformatted until the final formatting below. The
+                        ' count includes part rows with a null quantity or price.
+                        lblPtsQty.Text = Val(lblPtsQty.Text) + 1
+                        'Add to running total for this task/labor seq no.
+                        If IsDBNull(row("Qty_Used")) = False And IsDBNull(row("Unit_Price")) = False Then
+                            lblPtsAmt.Text = Val(lblPtsAmt.Text) + (row("Qty_Used") * row("Unit_Price"))
+                            lblTotalAmt.Text = Val(lblTotalAmt.Text) + (row("Qty_Used") * row("Unit_Price"))
+                            dblDollarsBilled = row("Qty_Used") * row("Unit_Price")
+                            If Convert.ToString(row("IS_TAXABLE")) = "Y" Then
+                                dblPtsDollarsBilledTaxable = dblPtsDollarsBilledTaxable + dblDollarsBilled
+                                strTaxCateg = ""
+                                ' The item's tax category is looked up only on platform "CP"; on other
+                                ' platforms an empty category is passed. The query runs through cmd on
+                                ' the DBName connection.
+                                If Session("Platform") = "CP" Then
+                                    strSQLNext = "select ITEM_NO, TAX_CATEG_COD, CATEG_COD, SUBCAT_COD from IM_ITEM where ITEM_NO = @ITEM_NO"
+                                    cmd.CommandText = strSQLNext
+                                    cmd.Parameters.Clear()
+                                    cmd.Parameters.AddWithValue("@ITEM_NO", row("ITEM_NO") & "")
+                                    sdaT.Dispose()
+                                    sdaT.SelectCommand = cmd
+                                    ds.Clear()
+                                    sdaT.Fill(ds)
+                                    If ds.Tables(0).Rows.Count > 0 Then
+                                        If IsDBNull(ds.Tables(0).Rows(0)("TAX_CATEG_COD")) = False Then
+                                            strTaxCateg = ds.Tables(0).Rows(0)("TAX_CATEG_COD")
+                                        End If
                                     End If
                                 End If
                             End If
-                        End If
-                        ' Non-taxable parts still call CalcTaxAmts, with a zero amount, so
-                        ' arrPartTaxes is always set before the ReDim and loop below read its
-                        ' bounds.
-                        If Convert.ToString(row("IS_TAXABLE")) = "Y" Then
-                            If IsDBNull(lblTaxCode.Text) = True Then
-                                arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilled, "", strTaxCateg)
+                            ' Non-taxable parts still call CalcTaxAmts, with a zero amount, so
+                            ' arrPartTaxes is always set before the ReDim and loop below read its
+                            ' bounds.
+                            If Convert.ToString(row("IS_TAXABLE")) = "Y" Then
+                                If IsDBNull(lblTaxCode.Text) = True Then
+                                    arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilled, "", strTaxCateg)
+                                Else
+                                    arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilled, lblTaxCode.Text, strTaxCateg)
+                                End If
                             Else
-                                arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilled, lblTaxCode.Text, strTaxCateg)
+                                If IsDBNull(lblTaxCode.Text) = True Then
+                                    arrPartTaxes = clsUtilities.CalcTaxAmts(0, "", strTaxCateg)
+                                Else
+                                    arrPartTaxes = clsUtilities.CalcTaxAmts(0, lblTaxCode.Text, strTaxCateg)
+                                End If
                             End If
-                        Else
-                            If IsDBNull(lblTaxCode.Text) = True Then
-                                arrPartTaxes = clsUtilities.CalcTaxAmts(0, "", strTaxCateg)
-                            Else
-                                arrPartTaxes = clsUtilities.CalcTaxAmts(0, lblTaxCode.Text, strTaxCateg)
-                            End If
+                            ' ReDim Preserve can resize only the last dimension, so tax lines are
+                            ' indexed along it and the four rows stay fixed. Row 0 adds up each tax
+                            ' line's amount across calls, and empty slots read as 0 through Val. Rows
+                            ' 1 to 3 take the values from the latest call.
+                            ReDim Preserve arrTaxes(3, UBound(arrPartTaxes, 2))
+                            For intRowCntr = 0 To UBound(arrPartTaxes, 2)
+                                ' Each part's tax is rounded to cents before it is added. Example: two
+                                ' parts each giving 0.125 add up to 0.26, not 0.25.
+                                dblDollarsBilledTaxes = Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero) + dblDollarsBilledTaxes
+                                arrTaxes(0, intRowCntr) = Val(arrTaxes(0, intRowCntr)) + Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
+                                arrTaxes(1, intRowCntr) = arrPartTaxes(1, intRowCntr)
+                                arrTaxes(2, intRowCntr) = arrPartTaxes(2, intRowCntr)
+                                arrTaxes(3, intRowCntr) = arrPartTaxes(3, intRowCntr)
+                            Next intRowCntr
                         End If
-                        ' ReDim Preserve can resize only the last dimension, so tax lines are
-                        ' indexed along it and the four rows stay fixed. Row 0 adds up each tax
-                        ' line's amount across calls, and empty slots read as 0 through Val. Rows
-                        ' 1 to 3 take the values from the latest call.
-                        ReDim Preserve arrTaxes(3, UBound(arrPartTaxes, 2))
-                        For intRowCntr = 0 To UBound(arrPartTaxes, 2)
-                            ' Each part's tax is rounded to cents before it is added. Example: two
-                            ' parts each giving 0.125 add up to 0.26, not 0.25.
-                            dblDollarsBilledTaxes = Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero) + dblDollarsBilledTaxes
-                            arrTaxes(0, intRowCntr) = Val(arrTaxes(0, intRowCntr)) + Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
-                            arrTaxes(1, intRowCntr) = arrPartTaxes(1, intRowCntr)
-                            arrTaxes(2, intRowCntr) = arrPartTaxes(2, intRowCntr)
-                            arrTaxes(3, intRowCntr) = arrPartTaxes(3, intRowCntr)
-                        Next intRowCntr
-                    End If
-                Next row
-                lblPtsAmt.Text = String.Format("{0:N2}", Val(lblPtsAmt.Text))
-            End If
+                    Next row
+                    lblPtsAmt.Text = String.Format("{0:N2}", Val(lblPtsAmt.Text))
+                End If
 
-            'Fill labor            
-            strSQLNext = "SELECT [TASK_SEQ_NO],[HOURS_TO_BILL],[HOURLY_PRICE],[IS_TAXABLE],[HRS_ADJ_FOR_FLAT] FROM [WO_LABOR] WHERE ([WORK_ORDER_NO] = @WO_NO) order by TASK_SEQ_NO, LBR_SEQ_NO"
-            dt.Clear()
-            cmdT.CommandText = strSQLNext
-            cmdT.Parameters.Clear()
-            cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-            sdaT.Dispose()
-            sdaT.SelectCommand = cmdT
-            sdaT.Fill(dt)
+                'Fill labor            
+                strSQLNext = "SELECT [TASK_SEQ_NO],[HOURS_TO_BILL],[HOURLY_PRICE],[IS_TAXABLE],[HRS_ADJ_FOR_FLAT] FROM [WO_LABOR] WHERE ([WORK_ORDER_NO] = @WO_NO) order by TASK_SEQ_NO, LBR_SEQ_NO"
+                dt.Clear()
+                cmdT.CommandText = strSQLNext
+                cmdT.Parameters.Clear()
+                cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                sdaT.Dispose()
+                sdaT.SelectCommand = cmdT
+                sdaT.Fill(dt)
 
-            If dt.Rows.Count > 0 Then
-                For Each row2 As DataRow In dt.Rows()
-                    lblLbrQty.Text = Val(lblLbrQty.Text) + 1
-                    ' A null adjustment becomes 0 so the subtraction in the amount lines below has
-                    ' a number to work with.
-                    If IsDBNull(row2("HRS_ADJ_FOR_FLAT")) Then
-                        row2("HRS_ADJ_FOR_FLAT") = 0
-                    End If
-                    ' The invoicing-code lookups rerun only when the task number changes, which
-                    ' depends on the ORDER BY TASK_SEQ_NO above. Each task therefore starts with a
-                    ' fresh allowance in ds4, and that allowance is reduced across the task's
-                    ' lines.
-                    If row2("TASK_SEQ_NO") <> intPrevTaskSeqNo Then
-                        strSQLNext = "Select INVOICING_CODE from WO_TASK where WORK_ORDER_NO = @WO_NO and  TASK_SEQ_NO = @TASK_SEQ_NO"
-                        cmdT.CommandText = strSQLNext
-                        cmdT.Parameters.Clear()
-                        cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-                        cmdT.Parameters.AddWithValue("@TASK_SEQ_NO", row2("TASK_SEQ_NO") & "")
-                        sdaT.Dispose()
-                        sdaT.SelectCommand = cmdT
-                        ds.Clear()
-                        sdaT.Fill(ds)
-                        If ds.Tables(0).Rows.Count > 0 Then
-                            strSQLNext = "Select TIME_FOR_FLAT_CHG, APPLY_LBR_TIMES_FLG from INVOICING_CODE where CODE = @CODE"
+                If dt.Rows.Count > 0 Then
+                    For Each row2 As DataRow In dt.Rows()
+                        lblLbrQty.Text = Val(lblLbrQty.Text) + 1
+                        ' A null adjustment becomes 0 so the subtraction in the amount lines below has
+                        ' a number to work with.
+                        If IsDBNull(row2("HRS_ADJ_FOR_FLAT")) Then
+                            row2("HRS_ADJ_FOR_FLAT") = 0
+                        End If
+                        ' The invoicing-code lookups rerun only when the task number changes, which
+                        ' depends on the ORDER BY TASK_SEQ_NO above. Each task therefore starts with a
+                        ' fresh allowance in ds4, and that allowance is reduced across the task's
+                        ' lines.
+                        If row2("TASK_SEQ_NO") <> intPrevTaskSeqNo Then
+                            strSQLNext = "Select INVOICING_CODE from WO_TASK where WORK_ORDER_NO = @WO_NO and  TASK_SEQ_NO = @TASK_SEQ_NO"
                             cmdT.CommandText = strSQLNext
                             cmdT.Parameters.Clear()
-                            cmdT.Parameters.AddWithValue("@CODE", ds.Tables(0).Rows(0)("INVOICING_CODE") & "")
+                            cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                            cmdT.Parameters.AddWithValue("@TASK_SEQ_NO", row2("TASK_SEQ_NO") & "")
                             sdaT.Dispose()
                             sdaT.SelectCommand = cmdT
-                            ds4.Clear()
-                            sdaT.Fill(ds4)
+                            ds.Clear()
+                            sdaT.Fill(ds)
+                            If ds.Tables(0).Rows.Count > 0 Then
+                                strSQLNext = "Select TIME_FOR_FLAT_CHG, APPLY_LBR_TIMES_FLG from INVOICING_CODE where CODE = @CODE"
+                                cmdT.CommandText = strSQLNext
+                                cmdT.Parameters.Clear()
+                                cmdT.Parameters.AddWithValue("@CODE", ds.Tables(0).Rows(0)("INVOICING_CODE") & "")
+                                sdaT.Dispose()
+                                sdaT.SelectCommand = cmdT
+                                ds4.Clear()
+                                sdaT.Fill(ds4)
+                            End If
+                            intPrevTaskSeqNo = row2("TASK_SEQ_NO")
                         End If
-                        intPrevTaskSeqNo = row2("TASK_SEQ_NO")
-                    End If
 
-                    'Add to running total for this task/labor seq no.
-                    If IsDBNull(row2("HOURS_TO_BILL")) = False And IsDBNull(row2("HOURLY_PRICE")) = False Then
-                        If row2("HOURS_TO_BILL") > 0 Then
-                            ' For lines with hours, any stored adjustment is discarded and worked
-                            ' out again from the invoicing code. These edits change only the
-                            ' in-memory DataTable, and nothing here writes them back.
-                            row2("HRS_ADJ_FOR_FLAT") = 0
-                            If ds.Tables(0).Rows.Count > 0 And ds4.Tables(0).Rows.Count > 0 Then
-                                If IsDBNull(ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG")) = False Then
-                                    If ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") > 0 Then
-                                        bolFlatHrs = True
-                                        ' TIME_FOR_FLAT_CHG is in minutes and HOURS_TO_BILL is in
-                                        ' hours, hence the *60 and /60. A line longer than the
-                                        ' flat allowance has only the allowance deducted, and a
-                                        ' shorter line is deducted in full. Example: 2.5 h against
-                                        ' a 90-minute allowance gives 150 > 90, so 1.5 h is
-                                        ' deducted and 1.0 h is billed.
-                                        If row2("HOURS_TO_BILL") * 60 > ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") Then
-                                            row2("HRS_ADJ_FOR_FLAT") = Math.Round(ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") / 60, 2, MidpointRounding.AwayFromZero)
-                                        Else
-                                            row2("HRS_ADJ_FOR_FLAT") = row2("HOURS_TO_BILL")
-                                        End If
-                                        ' With flag "T" the allowance is used up across the task's
-                                        ' labor lines. Otherwise the first line with hours takes
-                                        ' all of it. Example with "T", 90 minutes and two 1.0 h
-                                        ' lines: the first line deducts 1.0 h and leaves 30
-                                        ' minutes, and the second deducts 0.5 h and bills 0.5 h.
-                                        ' Without "T" the second line bills its full 1.0 h.
-                                        If Convert.ToString(ds4.Tables(0).Rows(0)("APPLY_LBR_TIMES_FLG")) = "T" Then
-                                            ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") = ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") - (row2("HRS_ADJ_FOR_FLAT") * 60)
-                                        Else
-                                            ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") = 0
+                        'Add to running total for this task/labor seq no.
+                        If IsDBNull(row2("HOURS_TO_BILL")) = False And IsDBNull(row2("HOURLY_PRICE")) = False Then
+                            If row2("HOURS_TO_BILL") > 0 Then
+                                ' For lines with hours, any stored adjustment is discarded and worked
+                                ' out again from the invoicing code. These edits change only the
+                                ' in-memory DataTable, and nothing here writes them back.
+                                row2("HRS_ADJ_FOR_FLAT") = 0
+                                If ds.Tables(0).Rows.Count > 0 AndAlso ds4.Tables(0).Rows.Count > 0 Then
+                                    If IsDBNull(ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG")) = False Then
+                                        If ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") > 0 Then
+                                            bolFlatHrs = True
+                                            ' TIME_FOR_FLAT_CHG is in minutes and HOURS_TO_BILL is in
+                                            ' hours, hence the *60 and /60. A line longer than the
+                                            ' flat allowance has only the allowance deducted, and a
+                                            ' shorter line is deducted in full. Example: 2.5 h against
+                                            ' a 90-minute allowance gives 150 > 90, so 1.5 h is
+                                            ' deducted and 1.0 h is billed.
+                                            If row2("HOURS_TO_BILL") * 60 > ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") Then
+                                                row2("HRS_ADJ_FOR_FLAT") = Math.Round(ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") / 60, 2, MidpointRounding.AwayFromZero)
+                                            Else
+                                                row2("HRS_ADJ_FOR_FLAT") = row2("HOURS_TO_BILL")
+                                            End If
+                                            ' With flag "T" the allowance is used up across the task's
+                                            ' labor lines. Otherwise the first line with hours takes
+                                            ' all of it. Example with "T", 90 minutes and two 1.0 h
+                                            ' lines: the first line deducts 1.0 h and leaves 30
+                                            ' minutes, and the second deducts 0.5 h and bills 0.5 h.
+                                            ' Without "T" the second line bills its full 1.0 h.
+                                            If Convert.ToString(ds4.Tables(0).Rows(0)("APPLY_LBR_TIMES_FLG")) = "T" Then
+                                                ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") = ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") - (row2("HRS_ADJ_FOR_FLAT") * 60)
+                                            Else
+                                                ds4.Tables(0).Rows(0)("TIME_FOR_FLAT_CHG") = 0
+                                            End If
                                         End If
                                     End If
                                 End If
                             End If
+                            lblLbrAmt.Text = Val(lblLbrAmt.Text) + ((row2("HOURS_TO_BILL") - row2("HRS_ADJ_FOR_FLAT")) * row2("HOURLY_PRICE"))
+                            lblTotalAmt.Text = Val(lblTotalAmt.Text) + ((row2("HOURS_TO_BILL") - row2("HRS_ADJ_FOR_FLAT")) * row2("HOURLY_PRICE"))
+                            If Convert.ToString(row2("IS_TAXABLE")) = "Y" Then
+                                dblDollarsBilledTaxable = dblDollarsBilledTaxable + ((row2("HOURS_TO_BILL") - row2("HRS_ADJ_FOR_FLAT")) * row2("HOURLY_PRICE"))
+                            End If
                         End If
-                        lblLbrAmt.Text = Val(lblLbrAmt.Text) + ((row2("HOURS_TO_BILL") - row2("HRS_ADJ_FOR_FLAT")) * row2("HOURLY_PRICE"))
-                        lblTotalAmt.Text = Val(lblTotalAmt.Text) + ((row2("HOURS_TO_BILL") - row2("HRS_ADJ_FOR_FLAT")) * row2("HOURLY_PRICE"))
-                        If Convert.ToString(row2("IS_TAXABLE")) = "Y" Then
-                            dblDollarsBilledTaxable = dblDollarsBilledTaxable + ((row2("HOURS_TO_BILL") - row2("HRS_ADJ_FOR_FLAT")) * row2("HOURLY_PRICE"))
-                        End If
+                    Next row2
+                    If bolFlatHrs = True Then
+                        lblLbrDesc.Text = lblLbrDesc.Text & " (adj)"
                     End If
-                Next row2
-                If bolFlatHrs = True Then
-                    lblLbrDesc.Text = lblLbrDesc.Text & " (adj)"
+                    lblLbrAmt.Text = String.Format("{0:N2}", Val(lblLbrAmt.Text))
                 End If
-                lblLbrAmt.Text = String.Format("{0:N2}", Val(lblLbrAmt.Text))
-            End If
 
 
-            strSQLNext = "SELECT [AMOUNT], [IS_TAXABLE] FROM [WO_ADDL_CHG] WHERE ([WORK_ORDER_NO] = @WO_NO)"
-            dt.Clear()
-            cmdT.CommandText = strSQLNext
-            cmdT.Parameters.Clear()
-            cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-            sdaT.Dispose()
-            sdaT.SelectCommand = cmdT
-            sdaT.Fill(dt)
+                strSQLNext = "SELECT [AMOUNT], [IS_TAXABLE] FROM [WO_ADDL_CHG] WHERE ([WORK_ORDER_NO] = @WO_NO)"
+                dt.Clear()
+                cmdT.CommandText = strSQLNext
+                cmdT.Parameters.Clear()
+                cmdT.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                sdaT.Dispose()
+                sdaT.SelectCommand = cmdT
+                sdaT.Fill(dt)
 
-            If dt.Rows.Count > 0 Then
-                For Each row3 As DataRow In dt.Rows()
-                    lblAddlQty.Text = Val(lblAddlQty.Text) + 1
-                    If IsDBNull(row3("AMOUNT")) = False Then
-                        lblAddlAmt.Text = Val(lblAddlAmt.Text) + row3("AMOUNT")
-                        lblTotalAmt.Text = Val(lblTotalAmt.Text) + row3("AMOUNT")
-                        If Convert.ToString(row3("IS_TAXABLE")) = "Y" Then
-                            dblDollarsBilledTaxable = dblDollarsBilledTaxable + row3("AMOUNT")
+                If dt.Rows.Count > 0 Then
+                    For Each row3 As DataRow In dt.Rows()
+                        lblAddlQty.Text = Val(lblAddlQty.Text) + 1
+                        If IsDBNull(row3("AMOUNT")) = False Then
+                            lblAddlAmt.Text = Val(lblAddlAmt.Text) + row3("AMOUNT")
+                            lblTotalAmt.Text = Val(lblTotalAmt.Text) + row3("AMOUNT")
+                            If Convert.ToString(row3("IS_TAXABLE")) = "Y" Then
+                                dblDollarsBilledTaxable = dblDollarsBilledTaxable + row3("AMOUNT")
+                            End If
                         End If
-                    End If
-                Next row3
-                lblAddlAmt.Text = String.Format("{0:N2}", Val(lblAddlAmt.Text))
-            End If
+                    Next row3
+                    lblAddlAmt.Text = String.Format("{0:N2}", Val(lblAddlAmt.Text))
+                End If
 
-            'Calc taxes
-            dblHoursBilled = 0
-            If IsDBNull(lblTaxCode.Text) = True Or lblTaxCode.Text = "" Then
-                ' Labor and additional charges are taxed together as one base with category "*",
-                ' separately from the per-part taxes above. The rounded results are merged into
-                ' arrTaxes by tax line index.
-                arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilledTaxable - dblHoursBilled, "", "*")
-            Else
-                arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilledTaxable - dblHoursBilled, lblTaxCode.Text, "*")
-            End If
+                'Calc taxes
+                dblHoursBilled = 0
+                If IsDBNull(lblTaxCode.Text) = True Or lblTaxCode.Text = "" Then
+                    ' Labor and additional charges are taxed together as one base with category "*",
+                    ' separately from the per-part taxes above. The rounded results are merged into
+                    ' arrTaxes by tax line index.
+                    arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilledTaxable - dblHoursBilled, "", "*")
+                Else
+                    arrPartTaxes = clsUtilities.CalcTaxAmts(dblDollarsBilledTaxable - dblHoursBilled, lblTaxCode.Text, "*")
+                End If
 
-            ReDim Preserve arrTaxes(3, UBound(arrPartTaxes, 2))
-            For intRowCntr = 0 To UBound(arrPartTaxes, 2)
-                dblDollarsBilledTaxes = Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero) + dblDollarsBilledTaxes
-                arrTaxes(0, intRowCntr) = Val(arrTaxes(0, intRowCntr)) + Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
-                arrTaxes(1, intRowCntr) = arrPartTaxes(1, intRowCntr)
-                arrTaxes(2, intRowCntr) = arrPartTaxes(2, intRowCntr)
-                arrTaxes(3, intRowCntr) = arrPartTaxes(3, intRowCntr)
-            Next intRowCntr
-            ' Tax and total add the same rounded figures, so the total equals parts + labor +
-            ' additional charges + the tax shown.
-            For intRowCntr = 0 To UBound(arrTaxes, 2)
-                lblTaxAmt.Text = Val(lblTaxAmt.Text) + Math.Round(Val(arrTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
-                lblTotalAmt.Text = Val(lblTotalAmt.Text) + Math.Round(Val(arrTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
-            Next intRowCntr
-            lblTaxAmt.Text = String.Format("{0:N2}", Val(lblTaxAmt.Text))
-            lblTotalAmt.Text = String.Format("{0:N2}", Val(lblTotalAmt.Text))
-            lblPmntsRcvd.Text = String.Format("{0:N2}", Val(lblPmntsRcvd.Text))
-            ' The formatted values may contain thousands separators, so CDbl is used here instead
-            ' of Val. Example: "1,234.50" minus "200.00" gives 1034.5, shown as "$1,034.50".
-            lblBalDue.Text = CDbl(lblTotalAmt.Text) - CDbl(lblPmntsRcvd.Text)
+                ReDim Preserve arrTaxes(3, UBound(arrPartTaxes, 2))
+                For intRowCntr = 0 To UBound(arrPartTaxes, 2)
+                    dblDollarsBilledTaxes = Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero) + dblDollarsBilledTaxes
+                    arrTaxes(0, intRowCntr) = Val(arrTaxes(0, intRowCntr)) + Math.Round(Val(arrPartTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
+                    arrTaxes(1, intRowCntr) = arrPartTaxes(1, intRowCntr)
+                    arrTaxes(2, intRowCntr) = arrPartTaxes(2, intRowCntr)
+                    arrTaxes(3, intRowCntr) = arrPartTaxes(3, intRowCntr)
+                Next intRowCntr
+                ' Tax and total add the same rounded figures, so the total equals parts + labor +
+                ' additional charges + the tax shown.
+                For intRowCntr = 0 To UBound(arrTaxes, 2)
+                    lblTaxAmt.Text = Val(lblTaxAmt.Text) + Math.Round(Val(arrTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
+                    lblTotalAmt.Text = Val(lblTotalAmt.Text) + Math.Round(Val(arrTaxes(0, intRowCntr)), 2, MidpointRounding.AwayFromZero)
+                Next intRowCntr
+                lblTaxAmt.Text = String.Format("{0:N2}", Val(lblTaxAmt.Text))
+                lblTotalAmt.Text = String.Format("{0:N2}", Val(lblTotalAmt.Text))
+                lblPmntsRcvd.Text = String.Format("{0:N2}", Val(lblPmntsRcvd.Text))
+                ' The formatted values may contain thousands separators, so CDbl is used here instead
+                ' of Val. Example: "1,234.50" minus "200.00" gives 1034.5, shown as "$1,034.50".
+                lblBalDue.Text = CDbl(lblTotalAmt.Text) - CDbl(lblPmntsRcvd.Text)
 
-            ' The dollar sign is left off when the session company name contains the given text,
-            ' compared case-insensitively.
-            If InStr(Session("CompanyName"), "aruba", CompareMethod.Text) = 0 Then
-                lblBalDue.Text = "$" & String.Format("{0:N2}", Val(lblBalDue.Text))
-            Else
-                lblBalDue.Text = String.Format("{0:N2}", Val(lblBalDue.Text))
-            End If
-            conn2.Close()
-            conn.Close()
-            conn2.Dispose()
-            conn.Dispose()
-            cmdT.Dispose()
-            cmd.Dispose()
-            dt.Dispose()
-            ds.Dispose()
+                ' The dollar sign is left off when the session company name contains the given text,
+                ' compared case-insensitively.
+                If InStr(Session("CompanyName"), "aruba", CompareMethod.Text) = 0 Then
+                    lblBalDue.Text = "$" & String.Format("{0:N2}", Val(lblBalDue.Text))
+                Else
+                    lblBalDue.Text = String.Format("{0:N2}", Val(lblBalDue.Text))
+                End If
+                conn2.Close()
+                conn.Close()
+                conn2.Dispose()
+                conn.Dispose()
+                cmdT.Dispose()
+                cmd.Dispose()
+                dt.Dispose()
+                ds.Dispose()
+
+            End Using
 
         End Using
-
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -850,7 +852,7 @@ Partial Class WOSummary
             sqlconn.Dispose()
             cmd.Dispose()
             ' lblSig is refreshed so the page shows the new signature without another load.
-            If IsDBNull(strSignature) = False Then lblSig.Text = strSignature
+            If IsDBNull(strSignature) = False Then lblSig.Text = "<img src=""data:image/svg+xml;base64," & Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(strSignature)) & """ />"
         End Using
 
         ms.Dispose()
@@ -950,287 +952,287 @@ Partial Class WOSummary
         ' DBName for the customer master tables.
         Dim strConnection2 As String = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("SVDBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
         Dim strConnection As String = "Data Source=" & HttpContext.Current.Session("DBServer") & ";Initial Catalog=" & HttpContext.Current.Session("DBName") & ";Persist Security Info=True;User ID=" & HttpContext.Current.Session("DBUserName") & ";Password=" & HttpContext.Current.Session("DBUserPassword")
-        Dim sqlconn As New SqlConnection(strConnection2)
-        Dim sqlconn7 As New SqlConnection(strConnection)
-        sqlconn.Open()
-        sqlconn7.Open()
-        Dim cmd As New SqlCommand(strSQLNext, sqlconn)
-        Dim cmd7 As New SqlCommand(strSQLNext, sqlconn7)
-        Dim ds As New DataSet
-        Dim ds2 As New DataSet
-        Dim ds3 As New DataSet
-        Dim da7 As New SqlDataAdapter(cmd)
-        Dim strTemp As String
+        Using sqlconn As New SqlConnection(strConnection2), sqlconn7 As New SqlConnection(strConnection)
+            sqlconn.Open()
+            sqlconn7.Open()
+            Dim cmd As New SqlCommand(strSQLNext, sqlconn)
+            Dim cmd7 As New SqlCommand(strSQLNext, sqlconn7)
+            Dim ds As New DataSet
+            Dim ds2 As New DataSet
+            Dim ds3 As New DataSet
+            Dim da7 As New SqlDataAdapter(cmd)
+            Dim strTemp As String
 
-        ' "No longer" messages are sent only if the old code has EMAIL_CHNG_FROM_FLG = "Y", and
-        ' "now" messages only if the new code has EMAIL_CHNG_TO_FLG = "Y". Each recipient type
-        ' also needs its own flag set to "Y" and a non-empty form value.
-        If strOrigStatus > "" Then
-            strTemp = "Work Order " & Session("WO_NO") & " for customer " & lblName.Text
-            strTemp = strTemp & " is "
-            strTemp = strTemp & "no longer "
-            strTemp = strTemp & strOrigStatus & "."
-            strSQLNext = "select DESCRIPTION, " _
-            & "EMAIL_CHNG_FROM_FLG, EMAIL_CUST_FLG, EMAIL_CUST_FORM, EMAIL_TECH_FLG, EMAIL_TECH_FORM, " _
-            & "EMAIL_ENTRY_USER_FLG, EMAIL_ENTRY_USER_FORM, EMAIL_LAST_USER_FLG, EMAIL_LAST_USER_FORM, " _
-            & "EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 " _
-            & "from STATUS_CODE where code = @CODE"
-            ds.Dispose()
-            da7.Dispose()
-            cmd.CommandText = strSQLNext
-            cmd.Parameters.Clear()
-            cmd.Parameters.AddWithValue("@CODE", strOrigStatus)
-            da7.SelectCommand = cmd
-            ds.Clear()
-            da7.Fill(ds)
-            If ds.Tables(0).Rows.Count > 0 Then
-                If ds.Tables(0).Rows(0)("EMAIL_CHNG_FROM_FLG") & "" = "Y" Then
-                    'status emailing active
-                    'customer
-                    If ds.Tables(0).Rows(0)("EMAIL_CUST_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_CUST_FORM") & "" > "" Then
-                        ' The work order's contact email is used first; the customer master is
-                        ' checked only when it is blank.
-                        If lblWOContact1Email.Text & "" > "" Then
-                            clsUtilities.SendAnEmail(lblWOContact1Email.Text, strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                        Else
-                            strSQLNext = "select EMAIL_ADRS_1,EMAIL_ADRS_2 from AR_CUST where CUST_NO = @CUST_NO"
-                            If Session("Platform") = "PBS" Then
-                                strSQLNext = "Select PRIMARY_EMAIL from CUSFIL00 where CUST_NO = @CUST_NO"
-                            ElseIf Session("Platform") = "GP" Then
-                                strSQLNext = "Select PHONE1 from RM00101 where CUSTNMBR = @CUST_NO"
+            ' "No longer" messages are sent only if the old code has EMAIL_CHNG_FROM_FLG = "Y", and
+            ' "now" messages only if the new code has EMAIL_CHNG_TO_FLG = "Y". Each recipient type
+            ' also needs its own flag set to "Y" and a non-empty form value.
+            If strOrigStatus > "" Then
+                strTemp = "Work Order " & Session("WO_NO") & " for customer " & lblName.Text
+                strTemp = strTemp & " is "
+                strTemp = strTemp & "no longer "
+                strTemp = strTemp & strOrigStatus & "."
+                strSQLNext = "select DESCRIPTION, " _
+                & "EMAIL_CHNG_FROM_FLG, EMAIL_CUST_FLG, EMAIL_CUST_FORM, EMAIL_TECH_FLG, EMAIL_TECH_FORM, " _
+                & "EMAIL_ENTRY_USER_FLG, EMAIL_ENTRY_USER_FORM, EMAIL_LAST_USER_FLG, EMAIL_LAST_USER_FORM, " _
+                & "EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 " _
+                & "from STATUS_CODE where code = @CODE"
+                ds.Dispose()
+                da7.Dispose()
+                cmd.CommandText = strSQLNext
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@CODE", strOrigStatus)
+                da7.SelectCommand = cmd
+                ds.Clear()
+                da7.Fill(ds)
+                If ds.Tables(0).Rows.Count > 0 Then
+                    If ds.Tables(0).Rows(0)("EMAIL_CHNG_FROM_FLG") & "" = "Y" Then
+                        'status emailing active
+                        'customer
+                        If ds.Tables(0).Rows(0)("EMAIL_CUST_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_CUST_FORM") & "" > "" Then
+                            ' The work order's contact email is used first; the customer master is
+                            ' checked only when it is blank.
+                            If lblWOContact1Email.Text & "" > "" Then
+                                clsUtilities.SendAnEmail(lblWOContact1Email.Text, strTemp, lblTaxAmt.Text, lblBalDue.Text)
                             Else
-                                strSQLNext = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CUST_NO"
-                            End If
-                            ds2.Dispose()
-                            da7.Dispose()
-                            cmd7.CommandText = strSQLNext
-                            cmd7.Parameters.Clear()
-                            cmd7.Parameters.AddWithValue("@CUST_NO", lblCustNo.Text)
-                            da7.SelectCommand = cmd7
-                            ds2.Clear()
-                            da7.Fill(ds2)
-                            ' On GP the query returns PHONE1 and no branch sends to it, so GP
-                            ' customers without a contact email get no message.
-                            If ds2.Tables(0).Rows.Count > 0 Then
+                                strSQLNext = "select EMAIL_ADRS_1,EMAIL_ADRS_2 from AR_CUST where CUST_NO = @CUST_NO"
                                 If Session("Platform") = "PBS" Then
-                                    If ds2.Tables(0).Rows(0)("PRIMARY_EMAIL") & "" > "" Then
-                                        clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("PRIMARY_EMAIL"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                                    End If
-                                ElseIf Session("Platform") <> "GP" Then
-                                    If ds2.Tables(0).Rows(0)("EMAIL_ADRS_1") & "" > "" Then
-                                        clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADRS_1"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                                    End If
+                                    strSQLNext = "Select PRIMARY_EMAIL from CUSFIL00 where CUST_NO = @CUST_NO"
+                                ElseIf Session("Platform") = "GP" Then
+                                    strSQLNext = "Select PHONE1 from RM00101 where CUSTNMBR = @CUST_NO"
+                                Else
+                                    strSQLNext = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CUST_NO"
                                 End If
+                                ds2.Dispose()
+                                da7.Dispose()
+                                cmd7.CommandText = strSQLNext
+                                cmd7.Parameters.Clear()
+                                cmd7.Parameters.AddWithValue("@CUST_NO", lblCustNo.Text)
+                                da7.SelectCommand = cmd7
+                                ds2.Clear()
+                                da7.Fill(ds2)
+                                ' On GP the query returns PHONE1 and no branch sends to it, so GP
+                                ' customers without a contact email get no message.
+                                If ds2.Tables(0).Rows.Count > 0 Then
+                                    If Session("Platform") = "PBS" Then
+                                        If ds2.Tables(0).Rows(0)("PRIMARY_EMAIL") & "" > "" Then
+                                            clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("PRIMARY_EMAIL"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                        End If
+                                    ElseIf Session("Platform") <> "GP" Then
+                                        If ds2.Tables(0).Rows(0)("EMAIL_ADRS_1") & "" > "" Then
+                                            clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADRS_1"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                        End If
+                                    End If
 
+                                End If
                             End If
                         End If
-                    End If
 
 
-                    'tech
-                    If ds.Tables(0).Rows(0)("EMAIL_TECH_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_TECH_FORM") & "" > "" Then
-                        ' The tech is the one on the labor line with the highest LBR_SEQ_NO.
-                        strSQLNext = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WO_NO order by LBR_SEQ_NO DESC"
-                        ds2.Dispose()
-                        da7.Dispose()
-                        cmd.CommandText = strSQLNext
-                        cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-                        da7.SelectCommand = cmd
-                        ds2.Clear()
-                        da7.Fill(ds2)
-                        If ds2.Tables(0).Rows.Count > 0 Then
-                            strSQLNext = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TECH_ID"
-                            ds3.Dispose()
+                        'tech
+                        If ds.Tables(0).Rows(0)("EMAIL_TECH_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_TECH_FORM") & "" > "" Then
+                            ' The tech is the one on the labor line with the highest LBR_SEQ_NO.
+                            strSQLNext = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WO_NO order by LBR_SEQ_NO DESC"
+                            ds2.Dispose()
                             da7.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
-                            cmd.Parameters.AddWithValue("@TECH_ID", ds2.Tables(0).Rows(0)("Tech_ID") & "")
+                            cmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
                             da7.SelectCommand = cmd
-                            ds3.Clear()
-                            da7.Fill(ds3)
-                            If ds3.Tables(0).Rows.Count > 0 Then
-                                If ds3.Tables(0).Rows(0)("EMAIL_ADRS") > "" Then
-                                    clsUtilities.SendAnEmail(ds3.Tables(0).Rows(0)("EMAIL_ADRS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                            ds2.Clear()
+                            da7.Fill(ds2)
+                            If ds2.Tables(0).Rows.Count > 0 Then
+                                strSQLNext = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TECH_ID"
+                                ds3.Dispose()
+                                da7.Dispose()
+                                cmd.CommandText = strSQLNext
+                                cmd.Parameters.Clear()
+                                cmd.Parameters.AddWithValue("@TECH_ID", ds2.Tables(0).Rows(0)("Tech_ID") & "")
+                                da7.SelectCommand = cmd
+                                ds3.Clear()
+                                da7.Fill(ds3)
+                                If ds3.Tables(0).Rows.Count > 0 Then
+                                    If ds3.Tables(0).Rows(0)("EMAIL_ADRS") & "" > "" Then
+                                        clsUtilities.SendAnEmail(ds3.Tables(0).Rows(0)("EMAIL_ADRS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                    End If
                                 End If
                             End If
                         End If
-                    End If
-                    'entry user
-                    If ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FORM") & "" > "" Then
-                        strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
-                        ds2.Dispose()
-                        da7.Dispose()
-                        cmd.CommandText = strSQLNext
-                        cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@USER_ID", lblWOEntryUser.Text)
-                        da7.SelectCommand = cmd
-                        ds2.Clear()
-                        da7.Fill(ds2)
-                        If ds2.Tables(0).Rows.Count > 0 Then
-                            If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
-                                clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                        'entry user
+                        If ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FORM") & "" > "" Then
+                            strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
+                            ds2.Dispose()
+                            da7.Dispose()
+                            cmd.CommandText = strSQLNext
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@USER_ID", lblWOEntryUser.Text)
+                            da7.SelectCommand = cmd
+                            ds2.Clear()
+                            da7.Fill(ds2)
+                            If ds2.Tables(0).Rows.Count > 0 Then
+                                If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
+                                    clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                End If
                             End If
                         End If
-                    End If
-                    'last could be diff than entry
-                    If ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FORM") & "" > "" Then
-                        strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
-                        ds2.Dispose()
-                        da7.Dispose()
-                        cmd.CommandText = strSQLNext
-                        cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@USER_ID", lblWOLastMaintUser.Text)
-                        da7.SelectCommand = cmd
-                        ds2.Clear()
-                        da7.Fill(ds2)
-                        If ds2.Tables(0).Rows.Count > 0 Then
-                            If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
-                                clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                        'last could be diff than entry
+                        If ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FORM") & "" > "" Then
+                            strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
+                            ds2.Dispose()
+                            da7.Dispose()
+                            cmd.CommandText = strSQLNext
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@USER_ID", lblWOLastMaintUser.Text)
+                            da7.SelectCommand = cmd
+                            ds2.Clear()
+                            da7.Fill(ds2)
+                            If ds2.Tables(0).Rows.Count > 0 Then
+                                If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
+                                    clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                End If
                             End If
                         End If
+                        'this user
+                        If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR") & "" > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM") & "" > "" Then
+                            clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                        End If
+                        If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2") & "" > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM_2") & "" > "" Then
+                            clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                        End If
                     End If
-                    'this user
-                    If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR") > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM") & "" > "" Then
-                        clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                    End If
-                    If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2") > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM_2") & "" > "" Then
-                        clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                End If
+
+
+            End If
+
+
+            If strNewStatus > "" Then
+                strTemp = "Work Order " & Session("WO_NO") & " for customer " & lblName.Text
+                strTemp = strTemp & " is "
+                strTemp = strTemp & "now "
+                strTemp = strTemp & strNewStatus & "."
+                strSQLNext = "select DESCRIPTION, " _
+                & "EMAIL_CHNG_TO_FLG, EMAIL_CUST_FLG, EMAIL_CUST_FORM, EMAIL_TECH_FLG, EMAIL_TECH_FORM, " _
+                & "EMAIL_ENTRY_USER_FLG, EMAIL_ENTRY_USER_FORM, EMAIL_LAST_USER_FLG, EMAIL_LAST_USER_FORM, " _
+                & "EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 " _
+                & "from STATUS_CODE where code = @CODE"
+                ds.Dispose()
+                da7.Dispose()
+                cmd.CommandText = strSQLNext
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@CODE", strNewStatus)
+                da7.SelectCommand = cmd
+                ds.Clear()
+                da7.Fill(ds)
+                If ds.Tables(0).Rows.Count > 0 Then
+                    If ds.Tables(0).Rows(0)("EMAIL_CHNG_TO_FLG") & "" = "Y" Then
+                        'customer
+                        If ds.Tables(0).Rows(0)("EMAIL_CUST_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_CUST_FORM") & "" > "" Then
+                            If lblWOContact1Email.Text & "" > "" Then
+                                clsUtilities.SendAnEmail(lblWOContact1Email.Text, strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                            Else
+                                strSQLNext = "select EMAIL_ADRS_1,EMAIL_ADRS_2 from AR_CUST where CUST_NO = @CUST_NO"
+                                If Session("Platform") = "PBS" Then
+                                    strSQLNext = "Select PRIMARY_EMAIL from CUSFIL00 where CUST_NO = @CUST_NO"
+                                ElseIf Session("Platform") = "GP" Then
+                                    strSQLNext = "Select PHONE1 from RM00101 where CUSTNMBR = @CUST_NO"
+                                Else
+                                    strSQLNext = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CUST_NO"
+                                End If
+                                ds2.Dispose()
+                                da7.Dispose()
+                                cmd7.CommandText = strSQLNext
+                                cmd7.Parameters.Clear()
+                                cmd7.Parameters.AddWithValue("@CUST_NO", lblCustNo.Text)
+                                da7.SelectCommand = cmd7
+                                ds2.Clear()
+                                da7.Fill(ds2)
+                                If ds2.Tables(0).Rows.Count > 0 Then
+                                    If Session("Platform") = "PBS" Then
+                                        If ds2.Tables(0).Rows(0)("PRIMARY_EMAIL") & "" > "" Then
+                                            clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("PRIMARY_EMAIL"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                        End If
+                                    ElseIf Session("Platform") <> "GP" Then
+                                        If ds2.Tables(0).Rows(0)("EMAIL_ADRS_1") & "" > "" Then
+                                            clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADRS_1"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                        End If
+                                    End If
+                                End If
+                            End If
+                        End If
+                        'tech
+                        If ds.Tables(0).Rows(0)("EMAIL_TECH_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_TECH_FORM") & "" > "" Then
+                            strSQLNext = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WO_NO order by LBR_SEQ_NO DESC"
+                            ds2.Dispose()
+                            da7.Dispose()
+                            cmd.CommandText = strSQLNext
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                            da7.SelectCommand = cmd
+                            ds2.Clear()
+                            da7.Fill(ds2)
+                            If ds2.Tables(0).Rows.Count > 0 Then
+                                strSQLNext = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TECH_ID"
+                                ds3.Dispose()
+                                da7.Dispose()
+                                cmd.CommandText = strSQLNext
+                                cmd.Parameters.Clear()
+                                cmd.Parameters.AddWithValue("@TECH_ID", ds2.Tables(0).Rows(0)("TECH_ID") & "")
+                                da7.SelectCommand = cmd
+                                ds3.Clear()
+                                da7.Fill(ds3)
+                                If ds3.Tables(0).Rows.Count > 0 Then
+                                    If ds3.Tables(0).Rows(0)("EMAIL_ADRS") & "" > "" Then
+                                        clsUtilities.SendAnEmail(ds3.Tables(0).Rows(0)("EMAIL_ADRS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                    End If
+                                End If
+                            End If
+                        End If
+                        'entry user
+                        If ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FORM") & "" > "" Then
+                            strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
+                            ds2.Dispose()
+                            da7.Dispose()
+                            cmd.CommandText = strSQLNext
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@USER_ID", lblWOEntryUser.Text)
+                            da7.SelectCommand = cmd
+                            ds2.Clear()
+                            da7.Fill(ds2)
+                            If ds2.Tables(0).Rows.Count > 0 Then
+                                If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
+                                    clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                End If
+                            End If
+                        End If
+                        'last user could be diff than entry
+                        If ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FORM") & "" > "" Then
+                            strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
+                            ds2.Dispose()
+                            da7.Dispose()
+                            cmd.CommandText = strSQLNext
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@USER_ID", lblWOLastMaintUser.Text)
+                            da7.SelectCommand = cmd
+                            ds2.Clear()
+                            da7.Fill(ds2)
+                            If ds2.Tables(0).Rows.Count > 0 Then
+                                If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
+                                    clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                                End If
+                            End If
+                        End If
+                        'this user
+                        If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR") & "" > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM") & "" > "" Then
+                            clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                        End If
+                        If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2") & "" > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM_2") & "" > "" Then
+                            clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
+                        End If
                     End If
                 End If
             End If
 
-
-        End If
-
-
-        If strNewStatus > "" Then
-            strTemp = "Work Order " & Session("WO_NO") & " for customer " & lblName.Text
-            strTemp = strTemp & " is "
-            strTemp = strTemp & "now "
-            strTemp = strTemp & strNewStatus & "."
-            strSQLNext = "select DESCRIPTION, " _
-            & "EMAIL_CHNG_TO_FLG, EMAIL_CUST_FLG, EMAIL_CUST_FORM, EMAIL_TECH_FLG, EMAIL_TECH_FORM, " _
-            & "EMAIL_ENTRY_USER_FLG, EMAIL_ENTRY_USER_FORM, EMAIL_LAST_USER_FLG, EMAIL_LAST_USER_FORM, " _
-            & "EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 " _
-            & "from STATUS_CODE where code = @CODE"
-            ds.Dispose()
-            da7.Dispose()
-            cmd.CommandText = strSQLNext
-            cmd.Parameters.Clear()
-            cmd.Parameters.AddWithValue("@CODE", strNewStatus)
-            da7.SelectCommand = cmd
-            ds.Clear()
-            da7.Fill(ds)
-            If ds.Tables(0).Rows.Count > 0 Then
-                If ds.Tables(0).Rows(0)("EMAIL_CHNG_TO_FLG") & "" = "Y" Then
-                    'customer
-                    If ds.Tables(0).Rows(0)("EMAIL_CUST_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_CUST_FORM") & "" > "" Then
-                        If lblWOContact1Email.Text & "" > "" Then
-                            clsUtilities.SendAnEmail(lblWOContact1Email.Text, strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                        Else
-                            strSQLNext = "select EMAIL_ADRS_1,EMAIL_ADRS_2 from AR_CUST where CUST_NO = @CUST_NO"
-                            If Session("Platform") = "PBS" Then
-                                strSQLNext = "Select PRIMARY_EMAIL from CUSFIL00 where CUST_NO = @CUST_NO"
-                            ElseIf Session("Platform") = "GP" Then
-                                strSQLNext = "Select PHONE1 from RM00101 where CUSTNMBR = @CUST_NO"
-                            Else
-                                strSQLNext = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CUST_NO"
-                            End If
-                            ds2.Dispose()
-                            da7.Dispose()
-                            cmd7.CommandText = strSQLNext
-                            cmd7.Parameters.Clear()
-                            cmd7.Parameters.AddWithValue("@CUST_NO", lblCustNo.Text)
-                            da7.SelectCommand = cmd7
-                            ds2.Clear()
-                            da7.Fill(ds2)
-                            If ds2.Tables(0).Rows.Count > 0 Then
-                                If Session("Platform") = "PBS" Then
-                                    If ds2.Tables(0).Rows(0)("PRIMARY_EMAIL") & "" > "" Then
-                                        clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("PRIMARY_EMAIL"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                                    End If
-                                ElseIf Session("Platform") <> "GP" Then
-                                    If ds2.Tables(0).Rows(0)("EMAIL_ADRS_1") & "" > "" Then
-                                        clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADRS_1"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                                    End If
-                                End If
-                            End If
-                        End If
-                    End If
-                    'tech
-                    If ds.Tables(0).Rows(0)("EMAIL_TECH_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_TECH_FORM") & "" > "" Then
-                        strSQLNext = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WO_NO order by LBR_SEQ_NO DESC"
-                        ds2.Dispose()
-                        da7.Dispose()
-                        cmd.CommandText = strSQLNext
-                        cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-                        da7.SelectCommand = cmd
-                        ds2.Clear()
-                        da7.Fill(ds2)
-                        If ds2.Tables(0).Rows.Count > 0 Then
-                            strSQLNext = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TECH_ID"
-                            ds3.Dispose()
-                            da7.Dispose()
-                            cmd.CommandText = strSQLNext
-                            cmd.Parameters.Clear()
-                            cmd.Parameters.AddWithValue("@TECH_ID", ds2.Tables(0).Rows(0)("TECH_ID") & "")
-                            da7.SelectCommand = cmd
-                            ds3.Clear()
-                            da7.Fill(ds3)
-                            If ds3.Tables(0).Rows.Count > 0 Then
-                                If ds3.Tables(0).Rows(0)("EMAIL_ADRS") & "" > "" Then
-                                    clsUtilities.SendAnEmail(ds3.Tables(0).Rows(0)("EMAIL_ADRS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                                End If
-                            End If
-                        End If
-                    End If
-                    'entry user
-                    If ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FORM") & "" > "" Then
-                        strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
-                        ds2.Dispose()
-                        da7.Dispose()
-                        cmd.CommandText = strSQLNext
-                        cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@USER_ID", lblWOEntryUser.Text)
-                        da7.SelectCommand = cmd
-                        ds2.Clear()
-                        da7.Fill(ds2)
-                        If ds2.Tables(0).Rows.Count > 0 Then
-                            If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
-                                clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                            End If
-                        End If
-                    End If
-                    'last user could be diff than entry
-                    If ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FORM") & "" > "" Then
-                        strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
-                        ds2.Dispose()
-                        da7.Dispose()
-                        cmd.CommandText = strSQLNext
-                        cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@USER_ID", lblWOLastMaintUser.Text)
-                        da7.SelectCommand = cmd
-                        ds2.Clear()
-                        da7.Fill(ds2)
-                        If ds2.Tables(0).Rows.Count > 0 Then
-                            If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
-                                clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                            End If
-                        End If
-                    End If
-                    'this user
-                    If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR") & "" > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM") & "" > "" Then
-                        clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                    End If
-                    If ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2") & "" > "" And ds.Tables(0).Rows(0)("EMAIL_THIS_FORM_2") & "" > "" Then
-                        clsUtilities.SendAnEmail(ds.Tables(0).Rows(0)("EMAIL_THIS_ADDR_2"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
-                    End If
-                End If
-            End If
-        End If
-
+        End Using
     End Sub
 
 End Class

@@ -90,8 +90,10 @@ Partial Public Class WOLabor
             Else
                 If intSched > 0 Then
                     strNewWOStatus = strDfltSchedStatus
-                Else
+                ElseIf intCompleted > 0 Then
                     strNewWOStatus = strDfltComplStatus
+                Else
+                    strNewWOStatus = strDfltLoggedStatus
                 End If
             End If
             'if the new work order status is one of the completed/invoiced status

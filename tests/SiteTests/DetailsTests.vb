@@ -12,10 +12,16 @@ Public Class DetailsTests
         Me.site = site
     End Sub
 
+    ' The control row's address format may be null.
     <Fact>
     Public Sub TheWorkOrderShowsItsTasksAndThePickedTaskGoesToLaborAndSummary()
         Using b As New Browser(site)
-            P2.Details(b.LogIn("ALAN", "alan1"), "1001")
+            P2.Query("UPDATE [CONTROL_INFO] SET [USE_ADDRESS_FORMAT] = NULL WHERE [CTL_KEY] = '1'")
+            Try
+                P2.Details(b.LogIn("ALAN", "alan1"), "1001")
+            Finally
+                P2.Query("UPDATE [CONTROL_INFO] SET [USE_ADDRESS_FORMAT] = 'N' WHERE [CTL_KEY] = '1'")
+            End Try
             Assert.EndsWith(" Work Order 1001 *DEMO*", b.Text("lblDetailsHdr"))
             Assert.Equal("C1001", b.Text("lblCustNo"))
             Assert.Equal("PORTLAND, ME 04101", b.Text("lblCityStZip"))

@@ -28,6 +28,16 @@ Public Class LaborTests
         End Using
     End Sub
 
+    ' Work order 1005 (LOG) has no labour: with its only line deleted, a save leaves it LOG.
+    <Fact>
+    Public Sub AWorkOrderWithNoLaborLeftIsLogged()
+        Using b As New Browser(site)
+            WorkOrders.Open(b, "ALAN", "alan1", "1005", 1, "ButtonLabor").Click("cmdAddNew")
+            b.Click("GridView1$ctl02$deleteButton").Click("ButtonSaveLabor")
+            Assert.Equal("LOG", P2.Query("SELECT [STATUS] FROM [WORK_ORDER] WHERE [WORK_ORDER_NO] = '1005'").Rows(0)(0))
+        End Using
+    End Sub
+
     ' The status follows the lines: one started -> DISP, all done -> COMPL and the question
     ' whether the work order is complete ("No" -> INCOMPL), one not started -> SCHED. Each
     ' status sends the e-mails its STATUS_CODE row asks for.
