@@ -94,7 +94,9 @@ Partial Class Home
                         Session("TechAddNewWOsFlg") = ""
                     End If
                 Else
-                    If txtUserID.Text = "!!!@@@SUPPORT_ID^" And txtPwd.Text = "YOUR_SUPPORT_PASSWORD" Then
+                    ' The support login's password is the SupportPassword setting; with none set,
+                    ' there is no support login.
+                    If txtUserID.Text = "!!!@@@SUPPORT_ID^" And txtPwd.Text > "" And txtPwd.Text = ConfigurationManager.AppSettings.Get("SupportPassword") Then
                         lblCustName.Text = "Welcome, Me!"
                         Session("TechDfltLoc") = ""
                         Session("TechSeeOthersFlg") = "Y"

@@ -43,6 +43,23 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub TheSupportLoginTakesOnlyThePasswordSetForIt()
+        Using b As New Browser(site)
+            b.Open("Default.aspx").Click("ButtonSubmit", "txtUserID", "!!!@@@SUPPORT_ID^", "txtPwd", "YOUR_SUPPORT_PASSWORD")
+            Assert.Equal("Invalid info entered", b.Text("CustomValidator1"))
+        End Using
+        site.SetAppSetting("SupportPassword", "help-desk-7")
+        Try
+            Using b As New Browser(site)
+                b.Open("Default.aspx").Click("ButtonSubmit", "txtUserID", "!!!@@@SUPPORT_ID^", "txtPwd", "help-desk-7")
+                Assert.Equal("Welcome, Me!", b.Text("lblCustName"))
+            End Using
+        Finally
+            site.SetAppSetting("SupportPassword", "")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheCompanyIsChosenWhenASecondDatabaseIsSet()
         site.SetAppSetting("DBName2", "DEMO2")
         Try
