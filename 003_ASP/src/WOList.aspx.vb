@@ -134,6 +134,8 @@ Public Class WOList
                         ", [WO_LABOR].[TIME_FOR_SCHED]" & _
                         " FROM [WORK_ORDER] LEFT JOIN [WO_LABOR] ON [WORK_ORDER].[Work_Order_No] = [WO_LABOR].[Work_Order_No] " & _
                         " WHERE ([WO_LABOR].[TECH_ID] IS NULL)"
+            ' Unassigned work orders have no schedule date, so only the completed filter applies.
+            If Not chkInclComplete.Checked Then SqlDataSource1.SelectCommand = SqlDataSource1.SelectCommand & " and [WORK_ORDER].[STATUS] <> @TerminalStatus"
         ElseIf Right(RadioButtonList1.SelectedValue, 6) = "others" Then 'OTHER TECH WOs - can be amend to plug in the tech value if multi-tech per WO
             ' TECH_ID <> @TechID is never true for NULL, so unassigned work orders are not listed
             ' here.

@@ -52,6 +52,21 @@ Public Class WorkOrderListTests
     End Sub
 
     <Fact>
+    Public Sub UnassignedWorkOrdersLeaveOutCompletedOnesUnlessIncluded()
+        P2.Query("INSERT INTO [WORK_ORDER] ([WORK_ORDER_NO],[CUSTOMER],[STATUS],[SVC_SITE_NAME]) VALUES ('1099','C1002','COMPL','MAPLE STREET BAKERY')")
+        Try
+            Using b As New Browser(site)
+                b.LogIn("ALAN", "alan1").PostBack("", "", "HiddenFieldOpt", "1")
+                Assert.DoesNotContain("1099", WorkOrders.Column(b, "GridView1", 1))
+                b.PostBack("chkInclComplete", "", "chkInclComplete", "on")
+                Assert.Contains("1099", WorkOrders.Column(b, "GridView1", 1))
+            End Using
+        Finally
+            P2.Query("DELETE FROM [WORK_ORDER] WHERE [WORK_ORDER_NO] = '1099'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OpensAWorkOrderAndTheNewWorkOrderPage()
         Using b As New Browser(site)
             WorkOrders.Open(b, "ALAN", "alan1", "1005", 1)
