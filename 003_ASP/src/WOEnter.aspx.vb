@@ -136,6 +136,7 @@ Partial Public Class WOEnter
         Try
             myAccessConnection.Open()
 
+ReadNextCallNo:
             strAccessSelect = "select * from CONTROL_INFO where CTL_KEY = '1'"
             myAccessCommand = New SqlCommand(strAccessSelect, myAccessConnection)
             Dim dSet As DataSet = New DataSet()
@@ -155,16 +156,20 @@ Partial Public Class WOEnter
             strAccessSelect = "UPDATE [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[CONTROL_INFO] SET "
             ' The work order takes the number read above, and the counter stores that number plus
             ' one. For example, NXT_CALL_NO "1500" gives work order 1500 and leaves "1501". A
-            ' non-numeric value makes CDbl throw before anything is written.
+            ' non-numeric value makes CDbl throw before anything is written. The counter is only
+            ' updated while it still holds the number read, so two saves at the same moment never
+            ' take the same number: the one that finds it changed reads it again.
             strAccessSelect = strAccessSelect & "[NXT_CALL_NO] = '" & CStr(CDbl(nxtcallno) + 1)
-            strAccessSelect = strAccessSelect & "' WHERE (CTL_KEY = '1')"
+            strAccessSelect = strAccessSelect & "' WHERE (CTL_KEY = '1' AND [NXT_CALL_NO] = @NxtCallNo)"
             dSet.Dispose()
             myAccessCommand.CommandText = strAccessSelect
+            myAccessCommand.Parameters.AddWithValue("@NxtCallNo", nxtcallno & "")
             sda.Dispose()
             sda.SelectCommand = myAccessCommand
             ' This update runs on its own, outside any transaction, before the inserts. If a later
             ' insert fails, the number is still used up and no work order holds it.
             r = myAccessCommand.ExecuteNonQuery()
+            If r = 0 And nxtcallno > "" Then GoTo ReadNextCallNo
 
             ' ADDRESS_ID is written as the text "MAIN" including its double-quote characters,
             ' because the VB literal """MAIN""" yields "MAIN" with quotes inside the SQL single
