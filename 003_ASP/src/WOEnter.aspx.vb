@@ -279,8 +279,9 @@ ReadNextCallNo:
     End Sub
 
     Protected Sub GridView2_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles GridView2.PageIndexChanging
-        SqlDataSource2.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
-        SqlDataSource2.SelectCommand = "SELECT [CUST_NO], [NAM], [PHONE_1] FROM [AR_CUST]"
+        ' The next page comes from the same query as the search: the platform's customer table
+        ' and the filters in the search boxes.
+        SetCustLookupDataSource()
         ModalPopupExtender1.Show()
     End Sub
 
@@ -303,7 +304,7 @@ ReadNextCallNo:
     End Sub
 
     Protected Sub GridView3_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles GridView3.PageIndexChanging
-        SqlDataSource3.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("SVDBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
+        SetLocLookupDataSource()
         ModalPopupExtender2.Show()
     End Sub
 

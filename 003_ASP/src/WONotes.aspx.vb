@@ -557,7 +557,8 @@ Public Class WONotes
 
     Protected Sub GridView3_PageIndexChanging(sender As Object, e As GridViewPageEventArgs) Handles GridView3.PageIndexChanging
 
-        SqlDataSource3.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("SVDBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
+        ' The next page comes from the same query as the search, filters included.
+        SetPNoteLookupDataSource()
         ' A postback hides the modal popup, so each popup handler shows it again.
         ModalPopupExtender2.Show()
 

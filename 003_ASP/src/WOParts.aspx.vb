@@ -530,36 +530,11 @@ Public Class WOParts
     End Sub
 
     ''' <summary>
-    ''' Paging rebuilds the item query and reapplies the default-location restriction before the
-    ''' next page is fetched.
+    ''' Paging rebuilds the item query as the search built it (platform, the default-location
+    ''' restriction and the search terms) before the next page is fetched.
     ''' </summary>
     Protected Sub GridView2_PageIndexChanging(ByVal sender As Object, ByVal e As GridViewPageEventArgs) Handles GridView2.PageIndexChanging
-        SqlDataSource2.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
-        SqlDataSource2.SelectParameters.Clear()
-        If Session("Platform") = "PBS" Then    ' PBS
-            SqlDataSource2.SelectCommand = "SELECT [ITEM_NO], [ITEM_DESC_1] as [DESCR], [ITEM_PROD_CAT] as [CATEG_COD], [ITEM_PRC_1] as [PRC_1] FROM [ITMFIL00]"
-        ElseIf Session("Platform") = "GP" Then
-            ' This was originally parameter based like the others.  I had it changed because the original was too slow.
-            SqlDataSource2.SelectCommand = "SELECT DISTINCT [IV00101].[ItemNmbr] as [ITEM_NO], " & _
-                "[IV00101].[ItemDesc] as [DESCR], [A].[LISTPRCE] as [PRC_1] " & _
-                "FROM [" & Session("DBName") & "].[" & Session("DBOwner") & "].[IV00101] " & _
-                "OUTER APPLY (SELECT TOP 1 [IV00105].[LISTPRCE] " & _
-                "FROM [" & Session("DBName") & "].[" & Session("DBOwner") & "].[IV00105] where " & _
-                "[IV00105].[ItemNmbr] = [IV00101].[ItemNmbr]) as A"
-
-        Else   '  CP
-            SqlDataSource2.SelectCommand = "SELECT DISTINCT [IM_ITEM].[ITEM_NO], [DESCR], [CATEG_COD], [PRC_1] FROM [IM_ITEM]"
-        End If
-        If Session("TechDfltLoc") > "" Then
-            If Session("Platform") = "PBS" Then    ' PBS
-                SqlDataSource2.SelectCommand += " WHERE [ITEM_NO] > ''"
-            ElseIf Session("Platform") = "GP" Then
-                SqlDataSource2.SelectCommand += " WHERE [ITEM_NO] > ''"
-            Else   ' CP
-                SqlDataSource2.SelectCommand += " left join IM_INV on [IM_INV].[ITEM_NO] = [IM_ITEM].[ITEM_NO] WHERE [LOC_ID] = @TechDfltLoc"
-                SqlDataSource2.SelectParameters.Add("TechDfltLoc", CStr(Session("TechDfltLoc")))
-            End If
-        End If
+        SetItemLookupDataSource()
         ModalPopupExtender1.Show()
     End Sub
 
@@ -592,12 +567,7 @@ Public Class WOParts
     End Sub
 
     Protected Sub GridView3_PageIndexChanging(ByVal sender As Object, ByVal e As GridViewPageEventArgs) Handles GridView3.PageIndexChanging
-        SqlDataSource3.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
-        If Session("Platform") = "PBS" Then    ' PBS
-            SqlDataSource3.SelectCommand = "SELECT [WHS] as [LOC_ID], [WHS_NAM] as [DESCR] FROM [WHSFIL00]"
-        ElseIf Session("Platform") = "GP" Then
-            SqlDataSource3.SelectCommand = "SELECT [LOCNCODE] as [LOC_ID], [LOCNDSCR] as [DESCR] FROM [IV40700]"
-        End If
+        SetLocLookupDataSource()
         ModalPopupExtender2.Show()
     End Sub
 

@@ -44,6 +44,23 @@ Public Class NewWorkOrderTests
     End Sub
 
     <Fact>
+    Public Sub PagesTheCustomerAndProblemCodeLookupsOfASearch()
+        WorkOrders.Company("INSERT INTO [AR_CUST] ([CUST_NO],[NAM],[PHONE_1]) VALUES " & WorkOrders.Eleven("('P{0:00}','PAGE CUSTOMER {0:00}','207-555-02{0:00}')"))
+        P2.Query("INSERT INTO [PROBLEM_CODE] ([CODE],[DESCRIPTION]) VALUES " & WorkOrders.Eleven("('PC{0:00}','PAGE CODE {0:00}')"))
+        Try
+            Using b As New Browser(site)
+                b.LogIn("ALAN", "alan1").Click("btnAddNewWO").Click("BtnItemSearch", "txtCustookupName", "page").PostBack("GridView2", "Page$2")
+                Assert.Equal({"P11"}, WorkOrders.Column(b, "GridView2", 1))
+                b.Click("btnLookupSvcCode").Click("BtnLocSearch", "txtLocLookupDescr", "page").PostBack("GridView3", "Page$2")
+                Assert.Equal({"PC11"}, WorkOrders.Column(b, "GridView3", 1))
+            End Using
+        Finally
+            WorkOrders.Company("DELETE FROM [AR_CUST] WHERE [CUST_NO] LIKE 'P__'")
+            P2.Query("DELETE FROM [PROBLEM_CODE] WHERE [CODE] LIKE 'PC__'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LooksUpCustomersInThePbsCustomerFile()
         site.SetAppSetting("Platform", "PBS")
         Try

@@ -29,6 +29,19 @@ Public Class NotesTests
     End Sub
 
     <Fact>
+    Public Sub PagesThePredefinedNoteLookupOfASearch()
+        P2.Query("INSERT INTO [PREDEF_NOTES] ([NOTE_ID],[DESCRIPTION],[RAW_TEXT]) VALUES " & WorkOrders.Eleven("('PN{0:00}','PAGE NOTE {0:00}','Page note.')"))
+        Try
+            Using b As New Browser(site)
+                WorkOrders.Open(b, "ALAN", "alan1", "1001", 0, "ButtonNotes").Click("ImageButtonPredefNote").Click("BtnPNoteSearch", "txtPNoteLookupDescr", "page").PostBack("GridView3", "Page$2")
+                Assert.Equal({"PN11"}, WorkOrders.Column(b, "GridView3", 1))
+            End Using
+        Finally
+            P2.Query("DELETE FROM [PREDEF_NOTES] WHERE [NOTE_ID] LIKE 'PN__'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheDemonstrationStopsAtTwoNotesAWorkOrder()
         Using b As New Browser(site)
             WorkOrders.Open(b, "ALAN", "alan1", "1005", 1, "ButtonNotes").Click("cmdAddNew")

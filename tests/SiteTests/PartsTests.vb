@@ -59,6 +59,25 @@ Public Class PartsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PagesTheItemAndLocationLookupsOfASearch()
+        WorkOrders.Company("INSERT INTO [IM_ITEM] ([ITEM_NO],[DESCR],[CATEG_COD],[PRC_1]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','PAGE ITEM {0:00}','PARTS',1)"))
+        WorkOrders.Company("INSERT INTO [IM_INV] ([ITEM_NO],[LOC_ID],[QTY_ON_HND],[AVG_COST],[LST_COST],[STD_COST]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','MAIN',1,1,1,1)"))
+        WorkOrders.Company("INSERT INTO [IM_LOC] ([LOC_ID],[DESCR]) VALUES " & WorkOrders.Eleven("('PL{0:00}','PAGE LOCATION {0:00}')"))
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupDescr", "page").PostBack("GridView2", "Page$2")
+                Assert.Equal({"PG-11"}, WorkOrders.Column(b, "GridView2", 1))
+                b.Click("btnLookupWhse").Click("BtnLocSearch", "txtLocLookupDescr", "page").PostBack("GridView3", "Page$2")
+                Assert.Equal({"PL11"}, WorkOrders.Column(b, "GridView3", 1))
+            End Using
+        Finally
+            WorkOrders.Company("DELETE FROM [IM_INV] WHERE [ITEM_NO] LIKE 'PG-%'")
+            WorkOrders.Company("DELETE FROM [IM_ITEM] WHERE [ITEM_NO] LIKE 'PG-%'")
+            WorkOrders.Company("DELETE FROM [IM_LOC] WHERE [LOC_ID] LIKE 'PL__'")
+        End Try
+    End Sub
+
     <Theory>
     <InlineData("nope", "MAIN", "CustomValidator1", "Item # not found")>
     <InlineData("flt-1620", "ZZZ", "CustomValidator2", "Location not found")>

@@ -91,6 +91,20 @@ Public Module WorkOrders
         Return String.Format("{0}$ctl{1:00}${2}", grid, Column(b, grid, index).IndexOf(text) + 2, link)
     End Function
 
+    ' Runs SQL on the test site's company catalog (customers, items, locations, prices).
+    Public Sub Company(ByVal sql As String)
+        Using conn As New Data.SqlClient.SqlConnection("Data Source=127.0.0.1," & (CInt(SiteFixture.Port) + 2) & ";Initial Catalog=DEMO;User ID=portal;Password=portal")
+            conn.Open()
+            Call New Data.SqlClient.SqlCommand(sql, conn).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' Eleven rows of VALUES from a row format whose {0} is the row's number, 1 to 11: a lookup's
+    ' second page then holds one row.
+    Public Function Eleven(ByVal row As String) As String
+        Return String.Join(",", Enumerable.Range(1, 11).Select(Function(i) String.Format(row, i)))
+    End Function
+
     ' Logs in and opens the work order from the list (option 0 mine, 1 unassigned, 2 others); then the
     ' page of its first task that button leads to, if any.
     Public Function Open(ByVal b As Browser, ByVal tech As String, ByVal password As String, ByVal wo As String, ByVal opt As Integer, Optional ByVal button As String = Nothing) As Browser
