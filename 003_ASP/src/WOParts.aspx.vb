@@ -799,7 +799,7 @@ Public Class WOParts
             If ds.Tables(0).Rows.Count > 0 Then
                 If Session("bolAddingNewPart") = "Y" Then
                     Me.txtDesc.Text = Trim(ds.Tables(0).Rows(0)("DESCR"))
-                    Me.txtUnitPrice.Text = ds.Tables(0).Rows(0)("PRC_1")
+                    Me.txtUnitPrice.Text = ds.Tables(0).Rows(0)("PRC_1") & ""
                     Me.txtUnitCost.Text = "0.00"
                     Me.txtQtyUsed.Text = "1"
                     ' The location must be filled before GetPartChargeAndCost runs, because

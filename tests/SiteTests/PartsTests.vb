@@ -123,4 +123,20 @@ Public Class PartsTests
             site.SetAppSetting("Platform", "CP")
         End Try
     End Sub
+
+    ' On GP an item may have no list price row.
+    <Fact>
+    Public Sub TakesAGpItemWithoutAListPrice()
+        WorkOrders.Company("INSERT INTO [IV00101] ([ItemNmbr],[ItemDesc],[ITMCLSCD]) VALUES ('HOSE-12','DRAIN HOSE 12 FT','PARTS')")
+        site.SetAppSetting("Platform", "GP")
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").PostBack("txtItem", "", "txtItem", "hose-12")
+                Assert.Equal({"DRAIN HOSE 12 FT", ""}, {b.Text("txtDesc"), b.Text("txtUnitPrice")})
+            End Using
+        Finally
+            site.SetAppSetting("Platform", "CP")
+            WorkOrders.Company("DELETE FROM [IV00101] WHERE [ItemNmbr] = 'HOSE-12'")
+        End Try
+    End Sub
 End Class
