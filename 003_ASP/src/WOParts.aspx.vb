@@ -170,6 +170,9 @@ Public Class WOParts
     ''' and on the session.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' A save that posts a changed item number validates the page before ButtonSavePart_Click
+        ' runs, so the save flag is set here already.
+        If Request.Form(ButtonSavePart.UniqueID) > "" Then Session("bolSaveButtonClicked") = "Y"
         If Not Page.IsPostBack Then
             'Populate the WO Description for Header Display
             lblDetailsHdr.Text = "Work Order " & Session("WO_No") & " - Parts"
@@ -373,11 +376,16 @@ Public Class WOParts
     End Sub
 
     ''' <summary>
-    ''' The save flag is set first so that validation running inside SavePart skips repricing. Both
-    ''' flags are cleared at the end, which also ends add mode.
+    ''' The save flag is set first so that the validation here and inside SavePart keeps what the
+    ''' user entered. A refused save clears it; both flags are cleared at the end, which also ends
+    ''' add mode.
     ''' </summary>
     Protected Sub ButtonSavePart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSavePart.Click
         Session("bolSaveButtonClicked") = "Y"
+        ' The save button does not validate the page, so the item and location are checked here.
+        CustomValidator1.Validate()
+        CustomValidator2.Validate()
+        If CustomValidator1.IsValid = False Or CustomValidator2.IsValid = False Then Session("bolSaveButtonClicked") = ""
         If CustomValidator1.IsValid = False Then Exit Sub
         If CustomValidator2.IsValid = False Then Exit Sub
         SavePart()
@@ -764,9 +772,9 @@ Public Class WOParts
 
     ''' <summary>
     ''' Checks that the item number exists in the back-office item table; an unknown item fails
-    ''' validation. When adding, it also fills the description, list price, cost 0.00, quantity 1
-    ''' and, if blank, the technician's default location, and then reprices. When editing, it only
-    ''' checks that the item exists.
+    ''' validation. When adding, it also fills the description, list price, cost 0.00 and, if
+    ''' blank, quantity 1 and the technician's default location, and then reprices; during a save
+    ''' it fills only blank fields. When editing, it only checks that the item exists.
     ''' </summary>
     Protected Sub CustomValidator1_ServerValidate(ByVal source As Object, ByVal args As ServerValidateEventArgs) Handles CustomValidator1.ServerValidate
         ' While adding with no item entered, validation passes without a lookup. This lets the add
@@ -798,19 +806,21 @@ Public Class WOParts
             dscmd.Fill(ds)
             If ds.Tables(0).Rows.Count > 0 Then
                 If Session("bolAddingNewPart") = "Y" Then
-                    Me.txtDesc.Text = Trim(ds.Tables(0).Rows(0)("DESCR"))
-                    Me.txtUnitPrice.Text = ds.Tables(0).Rows(0)("PRC_1") & ""
-                    Me.txtUnitCost.Text = "0.00"
-                    Me.txtQtyUsed.Text = "1"
+                    ' A save keeps what the user entered and fills only blank fields; the price is
+                    ' then worked out only if it was left blank. A quantity entered is always kept.
+                    Dim bolPricePart As Boolean = Session("bolSaveButtonClicked") <> "Y" Or Me.txtUnitPrice.Text = ""
+                    If Session("bolSaveButtonClicked") <> "Y" Or Me.txtDesc.Text = "" Then Me.txtDesc.Text = Trim(ds.Tables(0).Rows(0)("DESCR"))
+                    If bolPricePart Then Me.txtUnitPrice.Text = ds.Tables(0).Rows(0)("PRC_1") & ""
+                    If Session("bolSaveButtonClicked") <> "Y" Or Me.txtUnitCost.Text = "" Then Me.txtUnitCost.Text = "0.00"
+                    If Me.txtQtyUsed.Text = "" Then Me.txtQtyUsed.Text = "1"
                     ' The location must be filled before GetPartChargeAndCost runs, because
                     ' pricing and cost are read for txtLocation.
                     If Me.txtLocation.Text = "" Then
                         Me.txtLocation.Text = Session("TechDfltLoc")
                     End If
-                    ' The flag is "Y" while ButtonSavePart_Click runs. The re-validation from
-                    ' SavePart therefore fills blank fields but does not reprice over values the
-                    ' user may have edited.
-                    If Session("bolSaveButtonClicked") <> "Y" Then
+                    ' The flag is "Y" through a save's post. Its validation therefore fills blank
+                    ' fields but does not reprice over a price the user may have edited.
+                    If bolPricePart Then
                         GetPartChargeAndCost()
                     End If
                 End If

@@ -60,6 +60,33 @@ Public Class PartsTests
     End Sub
 
     <Fact>
+    Public Sub KeepsTheQuantityAndPriceEnteredWithTheItemOnSave()
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("ButtonSavePart", "txtItem", "BELT-A42", "txtQtyUsed", "2", "txtUnitPrice", "11.00")
+                Dim row As Integer = WorkOrders.Column(b, "GridView1", 2).IndexOf("BELT-A42")
+                Assert.Equal({"V-BELT A42", "2.00", "11.00"}, {3, 4, 5}.Select(Function(i) WorkOrders.Column(b, "GridView1", i)(row)))
+            End Using
+        Finally
+            P2.Query("DELETE FROM [WO_PARTS] WHERE [WORK_ORDER_NO] = '1005' AND [ITEM_NO] = 'BELT-A42'")
+        End Try
+    End Sub
+
+    ' A save is refused for an unknown location, and the next item chosen is priced for the customer.
+    <Fact>
+    Public Sub RefusesASaveForAnUnknownLocationAndPricesTheNextItemChosen()
+        Using b As New Browser(site)
+            OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "flt").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+            b.Click("ButtonSavePart", "txtLocation", "ZZZ")
+            Assert.Equal("Location not found", b.Text("CustomValidator2"))
+            Assert.DoesNotContain("FLT-1620", WorkOrders.Column(b, "GridView1", 2))
+            b.Click("BtnItemSearch", "txtItemLookupItemNo", "cap").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+            Assert.Equal("RUN CAPACITOR 35/5 MFD", b.Text("txtDesc"))
+            Assert.Equal(21.6, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PagesTheItemAndLocationLookupsOfASearch()
         WorkOrders.Company("INSERT INTO [IM_ITEM] ([ITEM_NO],[DESCR],[CATEG_COD],[PRC_1]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','PAGE ITEM {0:00}','PARTS',1)"))
         WorkOrders.Company("INSERT INTO [IM_INV] ([ITEM_NO],[LOC_ID],[QTY_ON_HND],[AVG_COST],[LST_COST],[STD_COST]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','MAIN',1,1,1,1)"))
