@@ -1152,39 +1152,39 @@ Public Class WOParts
                                     If ds2.Tables(0).Rows.Count > 0 Then   ' Check again as the generic check may still find no data
                                         With ds1.Tables(0)
                                             ' BASIS
-                                            If .Rows(.Rows.Count - 1)("PRC_BASIS") = "6" Then
+                                            If .Rows(intBRKindex)("PRC_BASIS") = "6" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_6")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "5" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "5" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_5")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "4" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "4" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_4")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "3" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "3" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_3")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "2" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "2" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_2")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "1" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "1" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_1")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "L" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "L" Then
                                                 Unit_Price = LST_COST
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "A" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "A" Then
                                                 Unit_Price = AVG_COST
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "S" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "S" Then
                                                 Unit_Price = STD_COST
                                             End If
                                             ' METHOD
-                                            If .Rows(.Rows.Count - 1)("PRC_METH") = "P" Or .Rows(.Rows.Count - 1)("PRC_METH") = "A" Then   ' PRICE
+                                            If .Rows(intBRKindex)("PRC_METH") = "P" Then   ' PRICE
                                                 ' Do Nothing - Just Get out of This IF
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "F" Then     ' FIXED 
-                                                Unit_Price = .Rows(.Rows.Count - 1)("AMT_OR_PCT")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "A" Then     '  ADD/SUBTRACT AMOUNT
-                                                Unit_Price = Unit_Price - .Rows(.Rows.Count - 1)("AMT_OR_PCT")   ' subtract discount amount from price
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "D" Then     '  % DISCOUNT FROM
-                                                Unit_Price = (Unit_Price - (Unit_Price * (.Rows(.Rows.Count - 1)("AMT_OR_PCT") * 0.01)))  ' decreases price by discount %
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "U" Then     ' MARKUP AMOUNT
-                                                Unit_Price = (Unit_Price + .Rows(.Rows.Count - 1)("AMT_OR_PCT"))  ' increases price by markup amount
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "M" Then     '  % MARKUP FROM
-                                                Unit_Price = (Unit_Price + (Unit_Price * (.Rows(.Rows.Count - 1)("AMT_OR_PCT") * 0.01)))  ' increases price by markup %
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "G" Then     ' GET 3RD PARTY PRICE AND ADD
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "F" Then     ' FIXED 
+                                                Unit_Price = .Rows(intBRKindex)("AMT_OR_PCT")
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "A" Then     '  ADD/SUBTRACT AMOUNT
+                                                Unit_Price = Unit_Price - .Rows(intBRKindex)("AMT_OR_PCT")   ' subtract discount amount from price
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "D" Then     '  % DISCOUNT FROM
+                                                Unit_Price = (Unit_Price - (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' decreases price by discount %
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "U" Then     ' MARKUP AMOUNT
+                                                Unit_Price = (Unit_Price + .Rows(intBRKindex)("AMT_OR_PCT"))  ' increases price by markup amount
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "M" Then     '  % MARKUP FROM
+                                                Unit_Price = (Unit_Price + (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' increases price by markup %
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "G" Then     ' GET 3RD PARTY PRICE AND ADD
                                             End If
                                             ' Pushes the group counter past the end so Next ends
                                             ' the outer loop. Only the first group that yields a

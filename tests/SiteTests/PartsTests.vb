@@ -86,6 +86,20 @@ Public Class PartsTests
         End Using
     End Sub
 
+    ' C1001's rule takes 10% off price 1 from 1 on; a second break takes 1.50 off price 2 from 10 on.
+    <Fact>
+    Public Sub PricesTheQuantityEnteredAtItsBreak()
+        WorkOrders.Company("INSERT INTO [IM_PRC_RUL_BRK] ([GRP_TYP],[GRP_COD],[RUL_SEQ_NO],[MIN_QTY],[PRC_BASIS],[PRC_METH],[AMT_OR_PCT]) VALUES ('C','CONTRACT',1,10,'2','A',1.50)")
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "flt", "txtQtyUsed", "10").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+                Assert.Equal(5.75, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+            End Using
+        Finally
+            WorkOrders.Company("DELETE FROM [IM_PRC_RUL_BRK] WHERE [GRP_COD] = 'CONTRACT' AND [MIN_QTY] = 10")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PagesTheItemAndLocationLookupsOfASearch()
         WorkOrders.Company("INSERT INTO [IM_ITEM] ([ITEM_NO],[DESCR],[CATEG_COD],[PRC_1]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','PAGE ITEM {0:00}','PARTS',1)"))
