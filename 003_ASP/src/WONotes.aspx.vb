@@ -310,7 +310,7 @@ Public Class WONotes
         SetDatasource()
 
         ' Restores the row that was selected before the save.
-        If GridView1.Rows.Count >= x Then
+        If GridView1.Rows.Count > x Then
             GridView1.SelectedIndex = x
         End If
 

@@ -309,10 +309,11 @@ Public Class WOParts
         SetDatasource()
         If GridView1.Rows.Count > 0 Then
             Session("Pts_Seq_No") = ""
-            ' On Error Resume Next stays in force until this procedure ends, so an error raised in
-            ' PopulatePart below is skipped as well.
+            ' On Error Resume Next covers only the read of the selected row; an error raised in
+            ' PopulatePart below is not skipped.
             On Error Resume Next
             Session("Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            On Error GoTo 0
         End If
         ' Populate the screen with the Record data
         PopulatePart()
@@ -396,7 +397,7 @@ Public Class WOParts
         If Session("bolAddingNewPart") = "Y" Then
             ' A newly added part is expected to show as the last grid row.
             GridView1.SelectedIndex = GridView1.Rows.Count - 1
-        ElseIf GridView1.Rows.Count >= x Then
+        ElseIf GridView1.Rows.Count > x Then
             GridView1.SelectedIndex = x
         End If
         Session("Pts_Seq_No") = ""
