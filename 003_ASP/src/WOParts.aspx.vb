@@ -170,6 +170,9 @@ Public Class WOParts
     ''' and on the session.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' A save that posts a changed item number validates the page before ButtonSavePart_Click
+        ' runs, so the save flag is set here already.
+        If Request.Form(ButtonSavePart.UniqueID) > "" Then Session("bolSaveButtonClicked") = "Y"
         If Not Page.IsPostBack Then
             'Populate the WO Description for Header Display
             lblDetailsHdr.Text = "Work Order " & Session("WO_No") & " - Parts"
@@ -306,10 +309,11 @@ Public Class WOParts
         SetDatasource()
         If GridView1.Rows.Count > 0 Then
             Session("Pts_Seq_No") = ""
-            ' On Error Resume Next stays in force until this procedure ends, so an error raised in
-            ' PopulatePart below is skipped as well.
+            ' On Error Resume Next covers only the read of the selected row; an error raised in
+            ' PopulatePart below is not skipped.
             On Error Resume Next
             Session("Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            On Error GoTo 0
         End If
         ' Populate the screen with the Record data
         PopulatePart()
@@ -373,11 +377,16 @@ Public Class WOParts
     End Sub
 
     ''' <summary>
-    ''' The save flag is set first so that validation running inside SavePart skips repricing. Both
-    ''' flags are cleared at the end, which also ends add mode.
+    ''' The save flag is set first so that the validation here and inside SavePart keeps what the
+    ''' user entered. A refused save clears it; both flags are cleared at the end, which also ends
+    ''' add mode.
     ''' </summary>
     Protected Sub ButtonSavePart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSavePart.Click
         Session("bolSaveButtonClicked") = "Y"
+        ' The save button does not validate the page, so the item and location are checked here.
+        CustomValidator1.Validate()
+        CustomValidator2.Validate()
+        If CustomValidator1.IsValid = False Or CustomValidator2.IsValid = False Then Session("bolSaveButtonClicked") = ""
         If CustomValidator1.IsValid = False Then Exit Sub
         If CustomValidator2.IsValid = False Then Exit Sub
         SavePart()
@@ -388,7 +397,7 @@ Public Class WOParts
         If Session("bolAddingNewPart") = "Y" Then
             ' A newly added part is expected to show as the last grid row.
             GridView1.SelectedIndex = GridView1.Rows.Count - 1
-        ElseIf GridView1.Rows.Count >= x Then
+        ElseIf GridView1.Rows.Count > x Then
             GridView1.SelectedIndex = x
         End If
         Session("Pts_Seq_No") = ""
@@ -530,36 +539,11 @@ Public Class WOParts
     End Sub
 
     ''' <summary>
-    ''' Paging rebuilds the item query and reapplies the default-location restriction before the
-    ''' next page is fetched.
+    ''' Paging rebuilds the item query as the search built it (platform, the default-location
+    ''' restriction and the search terms) before the next page is fetched.
     ''' </summary>
     Protected Sub GridView2_PageIndexChanging(ByVal sender As Object, ByVal e As GridViewPageEventArgs) Handles GridView2.PageIndexChanging
-        SqlDataSource2.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
-        SqlDataSource2.SelectParameters.Clear()
-        If Session("Platform") = "PBS" Then    ' PBS
-            SqlDataSource2.SelectCommand = "SELECT [ITEM_NO], [ITEM_DESC_1] as [DESCR], [ITEM_PROD_CAT] as [CATEG_COD], [ITEM_PRC_1] as [PRC_1] FROM [ITMFIL00]"
-        ElseIf Session("Platform") = "GP" Then
-            ' This was originally parameter based like the others.  I had it changed because the original was too slow.
-            SqlDataSource2.SelectCommand = "SELECT DISTINCT [IV00101].[ItemNmbr] as [ITEM_NO], " & _
-                "[IV00101].[ItemDesc] as [DESCR], [A].[LISTPRCE] as [PRC_1] " & _
-                "FROM [" & Session("DBName") & "].[" & Session("DBOwner") & "].[IV00101] " & _
-                "OUTER APPLY (SELECT TOP 1 [IV00105].[LISTPRCE] " & _
-                "FROM [" & Session("DBName") & "].[" & Session("DBOwner") & "].[IV00105] where " & _
-                "[IV00105].[ItemNmbr] = [IV00101].[ItemNmbr]) as A"
-
-        Else   '  CP
-            SqlDataSource2.SelectCommand = "SELECT DISTINCT [IM_ITEM].[ITEM_NO], [DESCR], [CATEG_COD], [PRC_1] FROM [IM_ITEM]"
-        End If
-        If Session("TechDfltLoc") > "" Then
-            If Session("Platform") = "PBS" Then    ' PBS
-                SqlDataSource2.SelectCommand += " WHERE [ITEM_NO] > ''"
-            ElseIf Session("Platform") = "GP" Then
-                SqlDataSource2.SelectCommand += " WHERE [ITEM_NO] > ''"
-            Else   ' CP
-                SqlDataSource2.SelectCommand += " left join IM_INV on [IM_INV].[ITEM_NO] = [IM_ITEM].[ITEM_NO] WHERE [LOC_ID] = @TechDfltLoc"
-                SqlDataSource2.SelectParameters.Add("TechDfltLoc", CStr(Session("TechDfltLoc")))
-            End If
-        End If
+        SetItemLookupDataSource()
         ModalPopupExtender1.Show()
     End Sub
 
@@ -592,12 +576,7 @@ Public Class WOParts
     End Sub
 
     Protected Sub GridView3_PageIndexChanging(ByVal sender As Object, ByVal e As GridViewPageEventArgs) Handles GridView3.PageIndexChanging
-        SqlDataSource3.ConnectionString = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
-        If Session("Platform") = "PBS" Then    ' PBS
-            SqlDataSource3.SelectCommand = "SELECT [WHS] as [LOC_ID], [WHS_NAM] as [DESCR] FROM [WHSFIL00]"
-        ElseIf Session("Platform") = "GP" Then
-            SqlDataSource3.SelectCommand = "SELECT [LOCNCODE] as [LOC_ID], [LOCNDSCR] as [DESCR] FROM [IV40700]"
-        End If
+        SetLocLookupDataSource()
         ModalPopupExtender2.Show()
     End Sub
 
@@ -794,9 +773,9 @@ Public Class WOParts
 
     ''' <summary>
     ''' Checks that the item number exists in the back-office item table; an unknown item fails
-    ''' validation. When adding, it also fills the description, list price, cost 0.00, quantity 1
-    ''' and, if blank, the technician's default location, and then reprices. When editing, it only
-    ''' checks that the item exists.
+    ''' validation. When adding, it also fills the description, list price, cost 0.00 and, if
+    ''' blank, quantity 1 and the technician's default location, and then reprices; during a save
+    ''' it fills only blank fields. When editing, it only checks that the item exists.
     ''' </summary>
     Protected Sub CustomValidator1_ServerValidate(ByVal source As Object, ByVal args As ServerValidateEventArgs) Handles CustomValidator1.ServerValidate
         ' While adding with no item entered, validation passes without a lookup. This lets the add
@@ -828,19 +807,21 @@ Public Class WOParts
             dscmd.Fill(ds)
             If ds.Tables(0).Rows.Count > 0 Then
                 If Session("bolAddingNewPart") = "Y" Then
-                    Me.txtDesc.Text = Trim(ds.Tables(0).Rows(0)("DESCR"))
-                    Me.txtUnitPrice.Text = ds.Tables(0).Rows(0)("PRC_1")
-                    Me.txtUnitCost.Text = "0.00"
-                    Me.txtQtyUsed.Text = "1"
+                    ' A save keeps what the user entered and fills only blank fields; the price is
+                    ' then worked out only if it was left blank. A quantity entered is always kept.
+                    Dim bolPricePart As Boolean = Session("bolSaveButtonClicked") <> "Y" Or Me.txtUnitPrice.Text = ""
+                    If Session("bolSaveButtonClicked") <> "Y" Or Me.txtDesc.Text = "" Then Me.txtDesc.Text = Trim(ds.Tables(0).Rows(0)("DESCR"))
+                    If bolPricePart Then Me.txtUnitPrice.Text = ds.Tables(0).Rows(0)("PRC_1") & ""
+                    If Session("bolSaveButtonClicked") <> "Y" Or Me.txtUnitCost.Text = "" Then Me.txtUnitCost.Text = "0.00"
+                    If Me.txtQtyUsed.Text = "" Then Me.txtQtyUsed.Text = "1"
                     ' The location must be filled before GetPartChargeAndCost runs, because
                     ' pricing and cost are read for txtLocation.
                     If Me.txtLocation.Text = "" Then
                         Me.txtLocation.Text = Session("TechDfltLoc")
                     End If
-                    ' The flag is "Y" while ButtonSavePart_Click runs. The re-validation from
-                    ' SavePart therefore fills blank fields but does not reprice over values the
-                    ' user may have edited.
-                    If Session("bolSaveButtonClicked") <> "Y" Then
+                    ' The flag is "Y" through a save's post. Its validation therefore fills blank
+                    ' fields but does not reprice over a price the user may have edited.
+                    If bolPricePart Then
                         GetPartChargeAndCost()
                     End If
                 End If
@@ -1172,39 +1153,39 @@ Public Class WOParts
                                     If ds2.Tables(0).Rows.Count > 0 Then   ' Check again as the generic check may still find no data
                                         With ds1.Tables(0)
                                             ' BASIS
-                                            If .Rows(.Rows.Count - 1)("PRC_BASIS") = "6" Then
+                                            If .Rows(intBRKindex)("PRC_BASIS") = "6" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_6")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "5" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "5" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_5")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "4" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "4" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_4")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "3" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "3" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_3")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "2" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "2" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_2")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "1" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "1" Then
                                                 Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_1")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "L" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "L" Then
                                                 Unit_Price = LST_COST
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "A" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "A" Then
                                                 Unit_Price = AVG_COST
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_BASIS") = "S" Then
+                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "S" Then
                                                 Unit_Price = STD_COST
                                             End If
                                             ' METHOD
-                                            If .Rows(.Rows.Count - 1)("PRC_METH") = "P" Or .Rows(.Rows.Count - 1)("PRC_METH") = "A" Then   ' PRICE
+                                            If .Rows(intBRKindex)("PRC_METH") = "P" Then   ' PRICE
                                                 ' Do Nothing - Just Get out of This IF
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "F" Then     ' FIXED 
-                                                Unit_Price = .Rows(.Rows.Count - 1)("AMT_OR_PCT")
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "A" Then     '  ADD/SUBTRACT AMOUNT
-                                                Unit_Price = Unit_Price - .Rows(.Rows.Count - 1)("AMT_OR_PCT")   ' subtract discount amount from price
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "D" Then     '  % DISCOUNT FROM
-                                                Unit_Price = (Unit_Price - (Unit_Price * (.Rows(.Rows.Count - 1)("AMT_OR_PCT") * 0.01)))  ' decreases price by discount %
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "U" Then     ' MARKUP AMOUNT
-                                                Unit_Price = (Unit_Price + .Rows(.Rows.Count - 1)("AMT_OR_PCT"))  ' increases price by markup amount
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "M" Then     '  % MARKUP FROM
-                                                Unit_Price = (Unit_Price + (Unit_Price * (.Rows(.Rows.Count - 1)("AMT_OR_PCT") * 0.01)))  ' increases price by markup %
-                                            ElseIf .Rows(.Rows.Count - 1)("PRC_METH") = "G" Then     ' GET 3RD PARTY PRICE AND ADD
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "F" Then     ' FIXED 
+                                                Unit_Price = .Rows(intBRKindex)("AMT_OR_PCT")
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "A" Then     '  ADD/SUBTRACT AMOUNT
+                                                Unit_Price = Unit_Price - .Rows(intBRKindex)("AMT_OR_PCT")   ' subtract discount amount from price
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "D" Then     '  % DISCOUNT FROM
+                                                Unit_Price = (Unit_Price - (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' decreases price by discount %
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "U" Then     ' MARKUP AMOUNT
+                                                Unit_Price = (Unit_Price + .Rows(intBRKindex)("AMT_OR_PCT"))  ' increases price by markup amount
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "M" Then     '  % MARKUP FROM
+                                                Unit_Price = (Unit_Price + (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' increases price by markup %
+                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "G" Then     ' GET 3RD PARTY PRICE AND ADD
                                             End If
                                             ' Pushes the group counter past the end so Next ends
                                             ' the outer loop. Only the first group that yields a

@@ -59,6 +59,66 @@ Public Class PartsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub KeepsTheQuantityAndPriceEnteredWithTheItemOnSave()
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("ButtonSavePart", "txtItem", "BELT-A42", "txtQtyUsed", "2", "txtUnitPrice", "11.00")
+                Dim row As Integer = WorkOrders.Column(b, "GridView1", 2).IndexOf("BELT-A42")
+                Assert.Equal({"V-BELT A42", "2.00", "11.00"}, {3, 4, 5}.Select(Function(i) WorkOrders.Column(b, "GridView1", i)(row)))
+            End Using
+        Finally
+            P2.Query("DELETE FROM [WO_PARTS] WHERE [WORK_ORDER_NO] = '1005' AND [ITEM_NO] = 'BELT-A42'")
+        End Try
+    End Sub
+
+    ' A save is refused for an unknown location, and the next item chosen is priced for the customer.
+    <Fact>
+    Public Sub RefusesASaveForAnUnknownLocationAndPricesTheNextItemChosen()
+        Using b As New Browser(site)
+            OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "flt").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+            b.Click("ButtonSavePart", "txtLocation", "ZZZ")
+            Assert.Equal("Location not found", b.Text("CustomValidator2"))
+            Assert.DoesNotContain("FLT-1620", WorkOrders.Column(b, "GridView1", 2))
+            b.Click("BtnItemSearch", "txtItemLookupItemNo", "cap").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+            Assert.Equal("RUN CAPACITOR 35/5 MFD", b.Text("txtDesc"))
+            Assert.Equal(21.6, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+        End Using
+    End Sub
+
+    ' C1001's rule takes 10% off price 1 from 1 on; a second break takes 1.50 off price 2 from 10 on.
+    <Fact>
+    Public Sub PricesTheQuantityEnteredAtItsBreak()
+        WorkOrders.Company("INSERT INTO [IM_PRC_RUL_BRK] ([GRP_TYP],[GRP_COD],[RUL_SEQ_NO],[MIN_QTY],[PRC_BASIS],[PRC_METH],[AMT_OR_PCT]) VALUES ('C','CONTRACT',1,10,'2','A',1.50)")
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "flt", "txtQtyUsed", "10").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
+                Assert.Equal(5.75, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
+            End Using
+        Finally
+            WorkOrders.Company("DELETE FROM [IM_PRC_RUL_BRK] WHERE [GRP_COD] = 'CONTRACT' AND [MIN_QTY] = 10")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PagesTheItemAndLocationLookupsOfASearch()
+        WorkOrders.Company("INSERT INTO [IM_ITEM] ([ITEM_NO],[DESCR],[CATEG_COD],[PRC_1]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','PAGE ITEM {0:00}','PARTS',1)"))
+        WorkOrders.Company("INSERT INTO [IM_INV] ([ITEM_NO],[LOC_ID],[QTY_ON_HND],[AVG_COST],[LST_COST],[STD_COST]) VALUES " & WorkOrders.Eleven("('PG-{0:00}','MAIN',1,1,1,1)"))
+        WorkOrders.Company("INSERT INTO [IM_LOC] ([LOC_ID],[DESCR]) VALUES " & WorkOrders.Eleven("('PL{0:00}','PAGE LOCATION {0:00}')"))
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupDescr", "page").PostBack("GridView2", "Page$2")
+                Assert.Equal({"PG-11"}, WorkOrders.Column(b, "GridView2", 1))
+                b.Click("btnLookupWhse").Click("BtnLocSearch", "txtLocLookupDescr", "page").PostBack("GridView3", "Page$2")
+                Assert.Equal({"PL11"}, WorkOrders.Column(b, "GridView3", 1))
+            End Using
+        Finally
+            WorkOrders.Company("DELETE FROM [IM_INV] WHERE [ITEM_NO] LIKE 'PG-%'")
+            WorkOrders.Company("DELETE FROM [IM_ITEM] WHERE [ITEM_NO] LIKE 'PG-%'")
+            WorkOrders.Company("DELETE FROM [IM_LOC] WHERE [LOC_ID] LIKE 'PL__'")
+        End Try
+    End Sub
+
     <Theory>
     <InlineData("nope", "MAIN", "CustomValidator1", "Item # not found")>
     <InlineData("flt-1620", "ZZZ", "CustomValidator2", "Location not found")>
@@ -102,6 +162,22 @@ Public Class PartsTests
             End Using
         Finally
             site.SetAppSetting("Platform", "CP")
+        End Try
+    End Sub
+
+    ' On GP an item may have no list price row.
+    <Fact>
+    Public Sub TakesAGpItemWithoutAListPrice()
+        WorkOrders.Company("INSERT INTO [IV00101] ([ItemNmbr],[ItemDesc],[ITMCLSCD]) VALUES ('HOSE-12','DRAIN HOSE 12 FT','PARTS')")
+        site.SetAppSetting("Platform", "GP")
+        Try
+            Using b As New Browser(site)
+                OpenParts(b).Click("cmdAddNew").PostBack("txtItem", "", "txtItem", "hose-12")
+                Assert.Equal({"DRAIN HOSE 12 FT", ""}, {b.Text("txtDesc"), b.Text("txtUnitPrice")})
+            End Using
+        Finally
+            site.SetAppSetting("Platform", "CP")
+            WorkOrders.Company("DELETE FROM [IV00101] WHERE [ItemNmbr] = 'HOSE-12'")
         End Try
     End Sub
 End Class

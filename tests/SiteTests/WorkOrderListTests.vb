@@ -52,6 +52,21 @@ Public Class WorkOrderListTests
     End Sub
 
     <Fact>
+    Public Sub UnassignedWorkOrdersLeaveOutCompletedOnesUnlessIncluded()
+        P2.Query("INSERT INTO [WORK_ORDER] ([WORK_ORDER_NO],[CUSTOMER],[STATUS],[SVC_SITE_NAME]) VALUES ('1099','C1002','COMPL','MAPLE STREET BAKERY')")
+        Try
+            Using b As New Browser(site)
+                b.LogIn("ALAN", "alan1").PostBack("", "", "HiddenFieldOpt", "1")
+                Assert.DoesNotContain("1099", WorkOrders.Column(b, "GridView1", 1))
+                b.PostBack("chkInclComplete", "", "chkInclComplete", "on")
+                Assert.Contains("1099", WorkOrders.Column(b, "GridView1", 1))
+            End Using
+        Finally
+            P2.Query("DELETE FROM [WORK_ORDER] WHERE [WORK_ORDER_NO] = '1099'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OpensAWorkOrderAndTheNewWorkOrderPage()
         Using b As New Browser(site)
             WorkOrders.Open(b, "ALAN", "alan1", "1005", 1)
@@ -74,6 +89,20 @@ Public Module WorkOrders
     ' The __doPostBack target of the link or button named link in the data row of a grid holding text in column index.
     Public Function InRow(ByVal b As Browser, ByVal grid As String, ByVal index As Integer, ByVal text As String, ByVal link As String) As String
         Return String.Format("{0}$ctl{1:00}${2}", grid, Column(b, grid, index).IndexOf(text) + 2, link)
+    End Function
+
+    ' Runs SQL on the test site's company catalog (customers, items, locations, prices).
+    Public Sub Company(ByVal sql As String)
+        Using conn As New Data.SqlClient.SqlConnection("Data Source=127.0.0.1," & (CInt(SiteFixture.Port) + 2) & ";Initial Catalog=DEMO;User ID=portal;Password=portal")
+            conn.Open()
+            Call New Data.SqlClient.SqlCommand(sql, conn).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' Eleven rows of VALUES from a row format whose {0} is the row's number, 1 to 11: a lookup's
+    ' second page then holds one row.
+    Public Function Eleven(ByVal row As String) As String
+        Return String.Join(",", Enumerable.Range(1, 11).Select(Function(i) String.Format(row, i)))
     End Function
 
     ' Logs in and opens the work order from the list (option 0 mine, 1 unassigned, 2 others); then the
