@@ -377,15 +377,12 @@ Public Class WOParts
     End Sub
 
     ''' <summary>
-    ''' The save flag is set first so that the validation here and inside SavePart keeps what the
-    ''' user entered. A refused save clears it; both flags are cleared at the end, which also ends
-    ''' add mode.
+    ''' The save flag is set first so that validation running inside SavePart keeps what the user
+    ''' entered. A refused save clears it; both flags are cleared at the end, which also ends add
+    ''' mode.
     ''' </summary>
     Protected Sub ButtonSavePart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSavePart.Click
         Session("bolSaveButtonClicked") = "Y"
-        ' The save button does not validate the page, so the item and location are checked here.
-        CustomValidator1.Validate()
-        CustomValidator2.Validate()
         If CustomValidator1.IsValid = False Or CustomValidator2.IsValid = False Then Session("bolSaveButtonClicked") = ""
         If CustomValidator1.IsValid = False Then Exit Sub
         If CustomValidator2.IsValid = False Then Exit Sub

@@ -72,14 +72,15 @@ Public Class PartsTests
         End Try
     End Sub
 
-    ' A save is refused for an unknown location, and the next item chosen is priced for the customer.
+    ' A save with an unknown item number typed is refused, and the next item chosen is priced for
+    ' the customer.
     <Fact>
-    Public Sub RefusesASaveForAnUnknownLocationAndPricesTheNextItemChosen()
+    Public Sub RefusesASaveForAnUnknownItemAndPricesTheNextItemChosen()
         Using b As New Browser(site)
             OpenParts(b).Click("cmdAddNew").Click("BtnItemSearch", "txtItemLookupItemNo", "flt").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
-            b.Click("ButtonSavePart", "txtLocation", "ZZZ")
-            Assert.Equal("Location not found", b.Text("CustomValidator2"))
-            Assert.DoesNotContain("FLT-1620", WorkOrders.Column(b, "GridView1", 2))
+            b.Click("ButtonSavePart", "txtItem", "NOPE")
+            Assert.Equal("Item # not found", b.Text("CustomValidator1"))
+            Assert.DoesNotContain("NOPE", WorkOrders.Column(b, "GridView1", 2))
             b.Click("BtnItemSearch", "txtItemLookupItemNo", "cap").PostBack("GridView2$ctl02$LKBConfirme0", "").Click("OkButton")
             Assert.Equal("RUN CAPACITOR 35/5 MFD", b.Text("txtDesc"))
             Assert.Equal(21.6, Double.Parse(b.Text("txtUnitPrice"), Globalization.CultureInfo.InvariantCulture))
