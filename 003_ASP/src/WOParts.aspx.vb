@@ -960,257 +960,262 @@ Public Class WOParts
         ConnectionString3 = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("DBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
         cn2 = New SqlConnection(ConnectionString2)
         cn3 = New SqlConnection(ConnectionString3)
-        cn2.Open()
-        cn3.Open()
-        SelectString = "SELECT [Code], [PARTS_PRICING_GROUP] from [INVOICING_CODE]" & _
-            " where [Code] = @InvcCode"
-        cmdInvoicingCode = New SqlCommand(SelectString, cn2)
-        cmdInvoicingCode.Parameters.AddWithValue("@InvcCode", Me.lblInvcCode.Text)
-        ds = New DataSet()
-        ds1 = New DataSet()
-        ds2 = New DataSet()
-        dsInvoicingCode = New DataSet()
-        dscmd = New SqlDataAdapter(cmdInvoicingCode)
-        dscmd.Fill(dsInvoicingCode)
-        If dsInvoicingCode.Tables(0).Rows.Count > 0 Then
-            ' If several invoicing-code rows come back, the last one supplies the pricing group. A
-            ' null group leaves it blank, which means no group restriction.
-            If Not (IsDBNull(dsInvoicingCode.Tables(0).Rows(dsInvoicingCode.Tables(0).Rows.Count - 1)("PARTS_PRICING_GROUP"))) Then
-                lcParts_Pricing_Group = dsInvoicingCode.Tables(0).Rows(dsInvoicingCode.Tables(0).Rows.Count - 1)("PARTS_PRICING_GROUP")
+        Try
+            cn2.Open()
+            cn3.Open()
+            SelectString = "SELECT [Code], [PARTS_PRICING_GROUP] from [INVOICING_CODE]" & _
+                " where [Code] = @InvcCode"
+            cmdInvoicingCode = New SqlCommand(SelectString, cn2)
+            cmdInvoicingCode.Parameters.AddWithValue("@InvcCode", Me.lblInvcCode.Text)
+            ds = New DataSet()
+            ds1 = New DataSet()
+            ds2 = New DataSet()
+            dsInvoicingCode = New DataSet()
+            dscmd = New SqlDataAdapter(cmdInvoicingCode)
+            dscmd.Fill(dsInvoicingCode)
+            If dsInvoicingCode.Tables(0).Rows.Count > 0 Then
+                ' If several invoicing-code rows come back, the last one supplies the pricing group. A
+                ' null group leaves it blank, which means no group restriction.
+                If Not (IsDBNull(dsInvoicingCode.Tables(0).Rows(dsInvoicingCode.Tables(0).Rows.Count - 1)("PARTS_PRICING_GROUP"))) Then
+                    lcParts_Pricing_Group = dsInvoicingCode.Tables(0).Rows(dsInvoicingCode.Tables(0).Rows.Count - 1)("PARTS_PRICING_GROUP")
+                End If
             End If
-        End If
 
-        Dim intGRPindex As Integer
-        Dim intRULindex As Integer
-        Dim intBRKindex As Integer
-        ' Get the Inventory Information for the Item
-        SelectString = "SELECT ITEM_NO,LOC_ID,AVG_COST,LST_COST,STD_COST FROM [IM_INV]" & _
-            " WHERE ([ITEM_NO] = @ItemNo) and ([LOC_ID] = @LocId)"
-        ds.Dispose()
-        cmd = New SqlCommand(SelectString, cn3)
-        cmd.Parameters.AddWithValue("@ItemNo", Me.txtItem.Text)
-        cmd.Parameters.AddWithValue("@LocId", Me.txtLocation.Text)
-        cmd.Parameters.AddWithValue("@CustNo", Me.lblCustNo.Text)
-        dscmd.Dispose()
-        dscmd.SelectCommand = cmd
-        ds.Clear()
-        dscmd.Fill(ds)
-        If ds.Tables(0).Rows.Count > 0 Then
-            AVG_COST = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("AVG_COST")
-            STD_COST = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("STD_COST")
-            LST_COST = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("LST_COST")
-            ' Unit cost becomes the average cost at this location. With no IM_INV row it stays at
-            ' the "0.00" set by the item validator.
-            Me.txtUnitCost.Text = AVG_COST
-        End If
+            Dim intGRPindex As Integer
+            Dim intRULindex As Integer
+            Dim intBRKindex As Integer
+            ' Get the Inventory Information for the Item
+            SelectString = "SELECT ITEM_NO,LOC_ID,AVG_COST,LST_COST,STD_COST FROM [IM_INV]" & _
+                " WHERE ([ITEM_NO] = @ItemNo) and ([LOC_ID] = @LocId)"
+            ds.Dispose()
+            cmd = New SqlCommand(SelectString, cn3)
+            cmd.Parameters.AddWithValue("@ItemNo", Me.txtItem.Text)
+            cmd.Parameters.AddWithValue("@LocId", Me.txtLocation.Text)
+            cmd.Parameters.AddWithValue("@CustNo", Me.lblCustNo.Text)
+            dscmd.Dispose()
+            dscmd.SelectCommand = cmd
+            ds.Clear()
+            dscmd.Fill(ds)
+            If ds.Tables(0).Rows.Count > 0 Then
+                AVG_COST = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("AVG_COST")
+                STD_COST = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("STD_COST")
+                LST_COST = ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)("LST_COST")
+                ' Unit cost becomes the average cost at this location. With no IM_INV row it stays at
+                ' the "0.00" set by the item validator.
+                Me.txtUnitCost.Text = AVG_COST
+            End If
 
-        ' Get the Price Groups (GRP_TYP = 'C") for the System
-        SelectString = "select * from IM_PRC_GRP where (GRP_TYP = 'C' or GRP_TYP = 'S') and ENABLED = 'Y'"
-        ' When the invoicing code names a parts pricing group, only that group code is considered.
-        If lcParts_Pricing_Group > "" Then
-            ' Use the Parts Pricing Group if it exists
-            SelectString = SelectString & " and GRP_COD = @GrpCod"
-            ' This command object and its parameters are reused for every later query in this
-            ' routine. That is why @CustNo was added above even though the inventory query does
-            ' not use it.
-            cmd.Parameters.AddWithValue("@GrpCod", lcParts_Pricing_Group)
-        End If
-        SelectString = SelectString & " Order by GRP_TYP, GRP_SEQ_NO"
-        ds.Dispose()
-        cmd.CommandText = SelectString
-        dscmd.Dispose()
-        dscmd.SelectCommand = cmd
-        ds.Clear()
-        dscmd.Fill(ds)
-        If ds.Tables(0).Rows.Count > 0 Then
-            ' The inner Do loop advances intGRPindex, which is also this For counter, so the scan
-            ' resumes after whichever group was last tried. For example, with three groups where
-            ' group 0's filter fails and group 1 matches but none of its rules apply, Next moves
-            ' on to group 2.
-            For intGRPindex = 0 To ds.Tables(0).Rows.Count - 1
-                With ds.Tables(0)
-                    Do While intGRPindex <= .Rows.Count - 1
-                        ' A null or blank customer filter counts as a match. Groups without a
-                        ' filter therefore stop the scan at that group.
-                        If (IsDBNull(.Rows(intGRPindex)("CUST_FILT"))) Then
-                            ' not a filter so must be ok (always put at bottom of filters)
-                            Exit Do
-                        ElseIf .Rows(intGRPindex)("CUST_FILT") = "" Then
-                            ' not a filter so must be ok (always put at bottom of filters)
-                            Exit Do
-                        Else
-                            ' CUST_FILT holds a SQL condition on AR_CUST and is appended as
-                            ' stored. Filter text that is not valid SQL makes Fill throw.
-                            SelectString = "Select * from AR_CUST where CUST_NO = @CustNo and " & .Rows(intGRPindex)("CUST_FILT")
-                            cmd.CommandText = SelectString
-                            dscmd.Dispose()
-                            dscmd.SelectCommand = cmd
-                            ds2.Clear()
-                            dscmd.Fill(ds2)
-                            ' check if the filter matched and get out if so
-                            If ds2.Tables(0).Rows.Count > 0 Then Exit Do
-                        End If
-                        intGRPindex += 1
-                    Loop
-                End With
-                ' if passed the filter process the rule set for the selected group type otherwise move on the next group type
-                If intGRPindex <= ds.Tables(0).Rows.Count - 1 Then
-                    ' The group type and code from the matched IM_PRC_GRP row are placed into the
-                    ' rule query as literals. Rules are taken in RUL_SEQ_NO order, so the first
-                    ' match wins.
-                    SelectString = "select * from IM_PRC_RUL where GRP_TYP = '" & ds.Tables(0).Rows(intGRPindex)("GRP_TYP") & "' and GRP_COD = '" & ds.Tables(0).Rows(intGRPindex)("GRP_cod") & "' order by RUL_SEQ_NO"
-                    cmd.CommandText = SelectString
-                    dscmd.Dispose()
-                    dscmd.SelectCommand = cmd
-                    ds2.Clear()
-                    dscmd.Fill(ds2)
-                    If ds2.Tables(0).Rows.Count > 0 Then
-                        For intRULindex = 0 To ds2.Tables(0).Rows.Count - 1
-                            ' Builds a query that returns a row only when this customer and this
-                            ' item both pass the rule's filters. For example: select * from
-                            ' AR_CUST, IM_ITEM where <CUST_FILT> and <ITEM_FILT> and
-                            ' AR_CUST.CUST_NO = @CustNo and IM_ITEM.ITEM_NO = @ItemNo. A blank
-                            ' filter adds nothing, so that rule matches any customer or item that
-                            ' exists.
-                            SelectString = "select * from AR_CUST, IM_ITEM where "
-                            If (IsDBNull(ds2.Tables(0).Rows(intRULindex)("CUST_FILT"))) Then
-                                ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
-                            ElseIf ds2.Tables(0).Rows(intRULindex)("CUST_FILT") = "" Then
-                                ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+            ' Get the Price Groups (GRP_TYP = 'C") for the System
+            SelectString = "select * from IM_PRC_GRP where (GRP_TYP = 'C' or GRP_TYP = 'S') and ENABLED = 'Y'"
+            ' When the invoicing code names a parts pricing group, only that group code is considered.
+            If lcParts_Pricing_Group > "" Then
+                ' Use the Parts Pricing Group if it exists
+                SelectString = SelectString & " and GRP_COD = @GrpCod"
+                ' This command object and its parameters are reused for every later query in this
+                ' routine. That is why @CustNo was added above even though the inventory query does
+                ' not use it.
+                cmd.Parameters.AddWithValue("@GrpCod", lcParts_Pricing_Group)
+            End If
+            SelectString = SelectString & " Order by GRP_TYP, GRP_SEQ_NO"
+            ds.Dispose()
+            cmd.CommandText = SelectString
+            dscmd.Dispose()
+            dscmd.SelectCommand = cmd
+            ds.Clear()
+            dscmd.Fill(ds)
+            If ds.Tables(0).Rows.Count > 0 Then
+                ' The inner Do loop advances intGRPindex, which is also this For counter, so the scan
+                ' resumes after whichever group was last tried. For example, with three groups where
+                ' group 0's filter fails and group 1 matches but none of its rules apply, Next moves
+                ' on to group 2.
+                For intGRPindex = 0 To ds.Tables(0).Rows.Count - 1
+                    With ds.Tables(0)
+                        Do While intGRPindex <= .Rows.Count - 1
+                            ' A null or blank customer filter counts as a match. Groups without a
+                            ' filter therefore stop the scan at that group.
+                            If (IsDBNull(.Rows(intGRPindex)("CUST_FILT"))) Then
+                                ' not a filter so must be ok (always put at bottom of filters)
+                                Exit Do
+                            ElseIf .Rows(intGRPindex)("CUST_FILT") = "" Then
+                                ' not a filter so must be ok (always put at bottom of filters)
+                                Exit Do
                             Else
-                                SelectString += ds2.Tables(0).Rows(intRULindex)("CUST_FILT") & " and "
+                                ' CUST_FILT holds a SQL condition on AR_CUST and is appended as
+                                ' stored. Filter text that is not valid SQL makes Fill throw.
+                                SelectString = "Select * from AR_CUST where CUST_NO = @CustNo and " & .Rows(intGRPindex)("CUST_FILT")
+                                cmd.CommandText = SelectString
+                                dscmd.Dispose()
+                                dscmd.SelectCommand = cmd
+                                ds2.Clear()
+                                dscmd.Fill(ds2)
+                                ' check if the filter matched and get out if so
+                                If ds2.Tables(0).Rows.Count > 0 Then Exit Do
                             End If
-                            If (IsDBNull(ds2.Tables(0).Rows(intRULindex)("ITEM_FILT"))) Then
-                                ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
-                            ElseIf ds2.Tables(0).Rows(intRULindex)("ITEM_FILT") = "" Then
-                                ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
-                            Else
-                                SelectString += ds2.Tables(0).Rows(intRULindex)("ITEM_FILT") & " and "
-                            End If
-                            If (IsDBNull(ds2.Tables(0).Rows(intRULindex)("SAL_FILT"))) Then
-                                ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
-                            ElseIf ds2.Tables(0).Rows(intRULindex)("SAL_FILT") = "" Then
-                                ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
-                            Else
-                                ' A rule with any sales filter gets a condition on item number
-                                ' 'z', so it matches only that item number.
-                                SelectString += "IM_ITEM.ITEM_NO = 'z' and "
-                            End If
-                            SelectString += "AR_CUST.CUST_NO = @CustNo and "
-                            SelectString += "IM_ITEM.ITEM_NO = @ItemNo"
-                            cmd.CommandText = SelectString
-                            dscmd.Dispose()
-                            dscmd.SelectCommand = cmd
-                            ds1.Clear()
-                            dscmd.Fill(ds1)
-                            ' check if the filter matched and get out if so
-                            If ds1.Tables(0).Rows.Count > 0 Then Exit For
-                        Next
-                        ' if passed the filter process the rule sets
-                        If intRULindex <= ds2.Tables(0).Rows.Count - 1 Then
-                            SelectString = "select * from IM_PRC_RUL_BRK where GRP_TYP = '" & ds2.Tables(0).Rows(intRULindex)("GRP_TYP") & "' and GRP_COD = '" & ds2.Tables(0).Rows(intRULindex)("GRP_cod") & "' and RUL_SEQ_NO = '" & ds2.Tables(0).Rows(intRULindex)("RUL_SEQ_NO") & "' Order by MIN_QTY DESC"
-                            cmd.CommandText = SelectString
-                            dscmd.Dispose()
-                            dscmd.SelectCommand = cmd
-                            ds1.Clear()
-                            dscmd.Fill(ds1)
-                            If ds1.Tables(0).Rows.Count > 0 Then
-                                ' Breaks come back ordered by MIN_QTY descending, so the first
-                                ' break the quantity reaches is the highest tier that applies.
-                                ' With breaks 10, 5 and 1 and a quantity of 7, the loop stops at
-                                ' index 1 (MIN_QTY 5). A quantity of 0 against those breaks
-                                ' matches none, and the price is left alone.
-                                For intBRKindex = 0 To ds1.Tables(0).Rows.Count - 1
-                                    If Val(txtQtyUsed.Text) >= ds1.Tables(0).Rows(intBRKindex)("MIN_QTY") Then
-                                        Exit For
-                                    End If
-                                Next
-                                ' if passed the brack filter then process the bracket basis
-                                If intBRKindex <= ds1.Tables(0).Rows.Count - 1 Then
-                                    ' Get the Prices for the Item
-                                    SelectString = "select * from IM_PRC where ITEM_NO = @ItemNo and LOC_ID = @LocId"
-                                    cmd.CommandText = SelectString
-                                    dscmd.Dispose()
-                                    dscmd.SelectCommand = cmd
-                                    ds2.Clear()
-                                    dscmd.Fill(ds2)
-                                    If ds2.Tables(0).Rows.Count > 0 Then
-                                    Else
-                                        'Get the Generic price if no specific location is found.'
-                                        SelectString = "select * from IM_PRC where ITEM_NO = @ItemNo and LOC_ID = '*'"
+                            intGRPindex += 1
+                        Loop
+                    End With
+                    ' if passed the filter process the rule set for the selected group type otherwise move on the next group type
+                    If intGRPindex <= ds.Tables(0).Rows.Count - 1 Then
+                        ' The group type and code from the matched IM_PRC_GRP row are placed into the
+                        ' rule query as literals. Rules are taken in RUL_SEQ_NO order, so the first
+                        ' match wins.
+                        SelectString = "select * from IM_PRC_RUL where GRP_TYP = '" & ds.Tables(0).Rows(intGRPindex)("GRP_TYP") & "' and GRP_COD = '" & ds.Tables(0).Rows(intGRPindex)("GRP_cod") & "' order by RUL_SEQ_NO"
+                        cmd.CommandText = SelectString
+                        dscmd.Dispose()
+                        dscmd.SelectCommand = cmd
+                        ds2.Clear()
+                        dscmd.Fill(ds2)
+                        If ds2.Tables(0).Rows.Count > 0 Then
+                            For intRULindex = 0 To ds2.Tables(0).Rows.Count - 1
+                                ' Builds a query that returns a row only when this customer and this
+                                ' item both pass the rule's filters. For example: select * from
+                                ' AR_CUST, IM_ITEM where <CUST_FILT> and <ITEM_FILT> and
+                                ' AR_CUST.CUST_NO = @CustNo and IM_ITEM.ITEM_NO = @ItemNo. A blank
+                                ' filter adds nothing, so that rule matches any customer or item that
+                                ' exists.
+                                SelectString = "select * from AR_CUST, IM_ITEM where "
+                                If (IsDBNull(ds2.Tables(0).Rows(intRULindex)("CUST_FILT"))) Then
+                                    ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+                                ElseIf ds2.Tables(0).Rows(intRULindex)("CUST_FILT") = "" Then
+                                    ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+                                Else
+                                    SelectString += ds2.Tables(0).Rows(intRULindex)("CUST_FILT") & " and "
+                                End If
+                                If (IsDBNull(ds2.Tables(0).Rows(intRULindex)("ITEM_FILT"))) Then
+                                    ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+                                ElseIf ds2.Tables(0).Rows(intRULindex)("ITEM_FILT") = "" Then
+                                    ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+                                Else
+                                    SelectString += ds2.Tables(0).Rows(intRULindex)("ITEM_FILT") & " and "
+                                End If
+                                If (IsDBNull(ds2.Tables(0).Rows(intRULindex)("SAL_FILT"))) Then
+                                    ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+                                ElseIf ds2.Tables(0).Rows(intRULindex)("SAL_FILT") = "" Then
+                                    ' not will always go to the bottom of the rule filter so if filter is blank then good to get out after adding to the select statement
+                                Else
+                                    ' A rule with any sales filter gets a condition on item number
+                                    ' 'z', so it matches only that item number.
+                                    SelectString += "IM_ITEM.ITEM_NO = 'z' and "
+                                End If
+                                SelectString += "AR_CUST.CUST_NO = @CustNo and "
+                                SelectString += "IM_ITEM.ITEM_NO = @ItemNo"
+                                cmd.CommandText = SelectString
+                                dscmd.Dispose()
+                                dscmd.SelectCommand = cmd
+                                ds1.Clear()
+                                dscmd.Fill(ds1)
+                                ' check if the filter matched and get out if so
+                                If ds1.Tables(0).Rows.Count > 0 Then Exit For
+                            Next
+                            ' if passed the filter process the rule sets
+                            If intRULindex <= ds2.Tables(0).Rows.Count - 1 Then
+                                SelectString = "select * from IM_PRC_RUL_BRK where GRP_TYP = '" & ds2.Tables(0).Rows(intRULindex)("GRP_TYP") & "' and GRP_COD = '" & ds2.Tables(0).Rows(intRULindex)("GRP_cod") & "' and RUL_SEQ_NO = '" & ds2.Tables(0).Rows(intRULindex)("RUL_SEQ_NO") & "' Order by MIN_QTY DESC"
+                                cmd.CommandText = SelectString
+                                dscmd.Dispose()
+                                dscmd.SelectCommand = cmd
+                                ds1.Clear()
+                                dscmd.Fill(ds1)
+                                If ds1.Tables(0).Rows.Count > 0 Then
+                                    ' Breaks come back ordered by MIN_QTY descending, so the first
+                                    ' break the quantity reaches is the highest tier that applies.
+                                    ' With breaks 10, 5 and 1 and a quantity of 7, the loop stops at
+                                    ' index 1 (MIN_QTY 5). A quantity of 0 against those breaks
+                                    ' matches none, and the price is left alone.
+                                    For intBRKindex = 0 To ds1.Tables(0).Rows.Count - 1
+                                        If Val(txtQtyUsed.Text) >= ds1.Tables(0).Rows(intBRKindex)("MIN_QTY") Then
+                                            Exit For
+                                        End If
+                                    Next
+                                    ' if passed the brack filter then process the bracket basis
+                                    If intBRKindex <= ds1.Tables(0).Rows.Count - 1 Then
+                                        ' Get the Prices for the Item
+                                        SelectString = "select * from IM_PRC where ITEM_NO = @ItemNo and LOC_ID = @LocId"
                                         cmd.CommandText = SelectString
                                         dscmd.Dispose()
                                         dscmd.SelectCommand = cmd
                                         ds2.Clear()
                                         dscmd.Fill(ds2)
                                         If ds2.Tables(0).Rows.Count > 0 Then
+                                        Else
+                                            'Get the Generic price if no specific location is found.'
+                                            SelectString = "select * from IM_PRC where ITEM_NO = @ItemNo and LOC_ID = '*'"
+                                            cmd.CommandText = SelectString
+                                            dscmd.Dispose()
+                                            dscmd.SelectCommand = cmd
+                                            ds2.Clear()
+                                            dscmd.Fill(ds2)
+                                            If ds2.Tables(0).Rows.Count > 0 Then
+                                            End If
                                         End If
-                                    End If
 
-                                    If ds2.Tables(0).Rows.Count > 0 Then   ' Check again as the generic check may still find no data
-                                        With ds1.Tables(0)
-                                            ' BASIS
-                                            If .Rows(intBRKindex)("PRC_BASIS") = "6" Then
-                                                Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_6")
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "5" Then
-                                                Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_5")
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "4" Then
-                                                Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_4")
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "3" Then
-                                                Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_3")
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "2" Then
-                                                Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_2")
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "1" Then
-                                                Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_1")
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "L" Then
-                                                Unit_Price = LST_COST
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "A" Then
-                                                Unit_Price = AVG_COST
-                                            ElseIf .Rows(intBRKindex)("PRC_BASIS") = "S" Then
-                                                Unit_Price = STD_COST
-                                            End If
-                                            ' METHOD
-                                            If .Rows(intBRKindex)("PRC_METH") = "P" Then   ' PRICE
-                                                ' Do Nothing - Just Get out of This IF
-                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "F" Then     ' FIXED 
-                                                Unit_Price = .Rows(intBRKindex)("AMT_OR_PCT")
-                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "A" Then     '  ADD/SUBTRACT AMOUNT
-                                                Unit_Price = Unit_Price - .Rows(intBRKindex)("AMT_OR_PCT")   ' subtract discount amount from price
-                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "D" Then     '  % DISCOUNT FROM
-                                                Unit_Price = (Unit_Price - (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' decreases price by discount %
-                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "U" Then     ' MARKUP AMOUNT
-                                                Unit_Price = (Unit_Price + .Rows(intBRKindex)("AMT_OR_PCT"))  ' increases price by markup amount
-                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "M" Then     '  % MARKUP FROM
-                                                Unit_Price = (Unit_Price + (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' increases price by markup %
-                                            ElseIf .Rows(intBRKindex)("PRC_METH") = "G" Then     ' GET 3RD PARTY PRICE AND ADD
-                                            End If
-                                            ' Pushes the group counter past the end so Next ends
-                                            ' the outer loop. Only the first group that yields a
-                                            ' price is ever applied.
-                                            intGRPindex = ds.Tables(0).Rows.Count
-                                        End With
+                                        If ds2.Tables(0).Rows.Count > 0 Then   ' Check again as the generic check may still find no data
+                                            With ds1.Tables(0)
+                                                ' BASIS
+                                                If .Rows(intBRKindex)("PRC_BASIS") = "6" Then
+                                                    Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_6")
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "5" Then
+                                                    Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_5")
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "4" Then
+                                                    Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_4")
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "3" Then
+                                                    Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_3")
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "2" Then
+                                                    Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_2")
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "1" Then
+                                                    Unit_Price = ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1)("PRC_1")
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "L" Then
+                                                    Unit_Price = LST_COST
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "A" Then
+                                                    Unit_Price = AVG_COST
+                                                ElseIf .Rows(intBRKindex)("PRC_BASIS") = "S" Then
+                                                    Unit_Price = STD_COST
+                                                End If
+                                                ' METHOD
+                                                If .Rows(intBRKindex)("PRC_METH") = "P" Then   ' PRICE
+                                                    ' Do Nothing - Just Get out of This IF
+                                                ElseIf .Rows(intBRKindex)("PRC_METH") = "F" Then     ' FIXED 
+                                                    Unit_Price = .Rows(intBRKindex)("AMT_OR_PCT")
+                                                ElseIf .Rows(intBRKindex)("PRC_METH") = "A" Then     '  ADD/SUBTRACT AMOUNT
+                                                    Unit_Price = Unit_Price - .Rows(intBRKindex)("AMT_OR_PCT")   ' subtract discount amount from price
+                                                ElseIf .Rows(intBRKindex)("PRC_METH") = "D" Then     '  % DISCOUNT FROM
+                                                    Unit_Price = (Unit_Price - (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' decreases price by discount %
+                                                ElseIf .Rows(intBRKindex)("PRC_METH") = "U" Then     ' MARKUP AMOUNT
+                                                    Unit_Price = (Unit_Price + .Rows(intBRKindex)("AMT_OR_PCT"))  ' increases price by markup amount
+                                                ElseIf .Rows(intBRKindex)("PRC_METH") = "M" Then     '  % MARKUP FROM
+                                                    Unit_Price = (Unit_Price + (Unit_Price * (.Rows(intBRKindex)("AMT_OR_PCT") * 0.01)))  ' increases price by markup %
+                                                ElseIf .Rows(intBRKindex)("PRC_METH") = "G" Then     ' GET 3RD PARTY PRICE AND ADD
+                                                End If
+                                                ' Pushes the group counter past the end so Next ends
+                                                ' the outer loop. Only the first group that yields a
+                                                ' price is ever applied.
+                                                intGRPindex = ds.Tables(0).Rows.Count
+                                            End With
+                                        End If
                                     End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
-        End If
-        ' When no group, rule or break applied, this writes back the value read at the start,
-        ' reformatted as a Double.
-        txtUnitPrice.Text = Unit_Price
-        cn2.Close()
-        cn2.Dispose()
-        cn3.Close()
-        cn3.Dispose()
-        cmdInvoicingCode.Dispose()
-        cmd.Dispose()
-        ds.Dispose()
-        ds1.Dispose()
-        ds2.Dispose()
-        dsInvoicingCode.Dispose()
-        dscmd.Dispose()
+                Next
+            End If
+            ' When no group, rule or break applied, this writes back the value read at the start,
+            ' reformatted as a Double.
+            txtUnitPrice.Text = Unit_Price
+            cn2.Close()
+            cn2.Dispose()
+            cn3.Close()
+            cn3.Dispose()
+            cmdInvoicingCode.Dispose()
+            cmd.Dispose()
+            ds.Dispose()
+            ds1.Dispose()
+            ds2.Dispose()
+            dsInvoicingCode.Dispose()
+            dscmd.Dispose()
+        Finally
+            cn2.Dispose()
+            cn3.Dispose()
+        End Try
 
     End Sub
 
