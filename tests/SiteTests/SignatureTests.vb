@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ' Job 23 (../shared/notes/jobs.md), part 001: the phone's signature page, WOSign.aspx, for work
 ' order 1003 opened from the list; Accept and Cancel lead back to the summary.
 <Collection("site")>
@@ -32,12 +30,7 @@ Public Class SignatureTests
             b.Click("ButtonSign", "txtSigData", Svg, "txtSigImgData", Png, "txtTypedName", "Pat Doe")
             Assert.NotNull(b.Text("ButtonSignPopup"))
         End Using
-        Dim signature As New DataTable
-        Using cmd As New SqlCommand("SELECT [NAME], [SIG_DATA], [SIG_IMAGE] FROM [WO_SIGNATURES] WHERE [WORK_ORDER_NO] = @WO AND [TASK_SEQ_NO] = 0 AND [LBR_SEQ_NO] = 0",
-                                    New SqlConnection("Data Source=127.0.0.1," & (CInt(SiteFixture.Port) + 2) & ";Initial Catalog=DEMOSV;User ID=portal;Password=portal"))
-            cmd.Parameters.AddWithValue("@WO", "1003")
-            Call New SqlDataAdapter(cmd).Fill(signature)
-        End Using
+        Dim signature As DataTable = P2.Query("SELECT [NAME], [SIG_DATA], [SIG_IMAGE] FROM [WO_SIGNATURES] WHERE [WORK_ORDER_NO] = @p0 AND [TASK_SEQ_NO] = 0 AND [LBR_SEQ_NO] = 0", "1003")
         Assert.Equal("Pat Doe", signature.Rows(0)("NAME"))
         Assert.Equal(Svg.Replace("image/svg+xml,", ""), signature.Rows(0)("SIG_DATA"))
         Dim jpeg As Byte() = signature.Rows(0)("SIG_IMAGE")
