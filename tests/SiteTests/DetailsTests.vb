@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
 
-' Jobs 9-11 (../shared/notes/jobs.md): the work order details page (part 002 WODetails). Work
+' The work order details page (part 002 WODetails). Work
 ' order 1001 (C1001, ALAN, tasks 10 and 20).
 <Collection("site")>
 Public Class DetailsTests

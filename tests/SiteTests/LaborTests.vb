@@ -1,4 +1,4 @@
-' Jobs 12-16 (../shared/notes/jobs.md): the labour page (part 002 WOLabor). Work order 1001
+' The labour page (part 002 WOLabor). Work order 1001
 ' task 20 (FLAT: 30 minutes at least, then 15-minute steps; special 60 and 30), line 10 of ALAN
 ' not started; work order 1002 (BETH), line 10 started. Each test leaves the lines as it found
 ' them.

@@ -1,4 +1,4 @@
-' Jobs 1-4, 25, 26 (../shared/notes/jobs.md): the login page (part 003 Home), the master page
+' The login page (part 003 Home), the master page
 ' (part 001), time-out and log out.
 <Collection("site")>
 Public Class LoginTests

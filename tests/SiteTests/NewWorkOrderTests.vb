@@ -1,4 +1,4 @@
-' Job 8 (../shared/notes/jobs.md): entering a new work order (part 003 WOEnter).
+' Entering a new work order (part 003 WOEnter).
 <Collection("site")>
 Public Class NewWorkOrderTests
     Private ReadOnly site As SiteFixture

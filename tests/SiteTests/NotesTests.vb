@@ -1,4 +1,4 @@
-' Job 19 (../shared/notes/jobs.md): the notes of a work order (part 003 WONotes), reached through
+' The notes of a work order (part 003 WONotes), reached through
 ' the work order's details page.
 <Collection("site")>
 Public Class NotesTests

@@ -1,4 +1,4 @@
-' Jobs 17-18 (../shared/notes/jobs.md): the parts of a task (part 003 WOParts), reached through
+' The parts of a task (part 003 WOParts), reached through
 ' the work order's details page.
 <Collection("site")>
 Public Class PartsTests

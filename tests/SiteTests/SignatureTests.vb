@@ -1,4 +1,4 @@
-' Job 23 (../shared/notes/jobs.md), part 001: the phone's signature page, WOSign.aspx, for work
+' Part 001: the phone's signature page, WOSign.aspx, for work
 ' order 1003 opened from the list; Accept and Cancel lead back to the summary.
 <Collection("site")>
 Public Class SignatureTests

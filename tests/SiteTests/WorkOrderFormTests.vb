@@ -1,6 +1,6 @@
 Imports System.IO
 
-' Job 24 (../shared/notes/jobs.md), part 001: the printable work order, WorkOrderForm.aspx (the
+' Part 001: the printable work order, WorkOrderForm.aspx (the
 ' details page opens it in a new window), filled from the site folder's WorkOrderLayout.html, else
 ' WorkOrderLayout.Default.html.
 <Collection("site")>

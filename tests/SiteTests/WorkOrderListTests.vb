@@ -1,4 +1,4 @@
-' Jobs 5-7 (../shared/notes/jobs.md): the work order list (part 003 WOList).
+' The work order list (part 003 WOList).
 <Collection("site")>
 Public Class WorkOrderListTests
     Private ReadOnly site As SiteFixture
