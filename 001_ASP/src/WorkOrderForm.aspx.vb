@@ -13,7 +13,7 @@ Partial Public Class WorkOrderForm
 
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim DebugString As String = ""
+        Dim FormHtml As String = ""
         Dim Layout As String = ""
         Dim strLayoutFile As String = Server.MapPath("WorkOrderLayout.html")
         If File.Exists(strLayoutFile) Then
@@ -24,7 +24,7 @@ Partial Public Class WorkOrderForm
             Catch ex As Exception
                 Layout = ""
             End Try
-            DebugString = clsUtilities.BuildEmailBody(Layout, False, 0, 0)
+            FormHtml = clsUtilities.BuildEmailBody(Layout, False, 0, 0)
         Else
             strLayoutFile = Server.MapPath("WorkOrderLayout.Default.html")
             If File.Exists(strLayoutFile) Then
@@ -35,12 +35,12 @@ Partial Public Class WorkOrderForm
                 Catch ex As Exception
                     Layout = ""
                 End Try
-                DebugString = clsUtilities.BuildEmailBody(Layout, False, 0, 0)
+                FormHtml = clsUtilities.BuildEmailBody(Layout, False, 0, 0)
             End If
         End If
-        If DebugString = "" Then DebugString = "<H1>WorkOrderLayout.html was not found."
+        If FormHtml = "" Then FormHtml = "<H1>WorkOrderLayout.html was not found."
         Dim Lit As New Literal
-        Lit.Text = DebugString
+        Lit.Text = FormHtml
         LocalPlaceHolder.Controls.Add(Lit)
 
     End Sub
