@@ -24,8 +24,6 @@ Namespace ASP
         ' initialized, to work as on .NET. Mono's SqlDataSource reloads the view state of
         ' parameters that a page added in code before it has made their collections, and fails on
         ' the postback: they are made here, so the pages' SelectParameters.Add works.
-        ' The walk leaves alone controls with no children yet: asking a GridView for its Controls
-        ' this early builds it empty before its view state, which then lands on the rows it binds.
         Protected Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
             Dim page As Page = TryCast(Context.Handler, Page)
             If page IsNot Nothing Then AddHandler page.InitComplete, Sub() AdaptToMono(page)
