@@ -289,7 +289,7 @@ ReadNextCallNo:
         Session("LookupCust") = ""
         ' LookupCust is shared by the customer and problem-code popups. Each lookup button clears
         ' it first, and OkButton or OkLocButton copies it into its field and clears it again.
-        Session("LookupCust") = Convert.ToString(GridView2.SelectedRow.Cells(1).Text)
+        Session("LookupCust") = GridView2.SelectedRow.Cells(1).Text
         ModalPopupExtender1.Show()
     End Sub
 
@@ -310,7 +310,7 @@ ReadNextCallNo:
 
     Protected Sub GridView3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridView3.SelectedIndexChanged
         Session("LookupCust") = ""
-        Session("LookupCust") = Convert.ToString(GridView3.SelectedRow.Cells(1).Text)
+        Session("LookupCust") = GridView3.SelectedRow.Cells(1).Text
         ModalPopupExtender2.Show()
     End Sub
 

@@ -148,7 +148,7 @@ Public Class WONotes
                 ' Cell 1 of GridView1 holds NOTE_ID. The delete, save and select handlers read the
                 ' same cell, so reordering the grid's columns changes which value becomes the note
                 ' key.
-                Session("NOTE_ID") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+                Session("NOTE_ID") = GridView1.SelectedRow.Cells(1).Text
 
                 PopulateNote()
             End If
@@ -204,7 +204,7 @@ Public Class WONotes
                 comm.CommandText = strSQL
                 comm.Parameters.AddWithValue("@WO_NO", Convert.ToString(Session("WO_NO")))
                 ' The note ID comes from the clicked row, not from Session.
-                comm.Parameters.AddWithValue("@NOTE_ID", Convert.ToString(objGridViewRow.Cells(1).Text))
+                comm.Parameters.AddWithValue("@NOTE_ID", objGridViewRow.Cells(1).Text)
                 Dim x As Integer = comm.ExecuteNonQuery()
 
                 conn.Close()
@@ -218,7 +218,7 @@ Public Class WONotes
 
         If GridView1.Rows.Count > 0 Then
             Session("NOTE_ID") = ""
-            Session("NOTE_ID") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("NOTE_ID") = GridView1.SelectedRow.Cells(1).Text
         End If
 
         ' If no rows are left, NOTE_ID still holds the deleted ID. The lookup finds nothing, and
@@ -229,7 +229,7 @@ Public Class WONotes
 
     Protected Sub GridView1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles GridView1.SelectedIndexChanged
         Session("NOTE_ID") = ""
-        Session("NOTE_ID") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("NOTE_ID") = GridView1.SelectedRow.Cells(1).Text
 
         PopulateNote()
     End Sub
@@ -318,7 +318,7 @@ Public Class WONotes
 
         If GridView1.Rows.Count = 0 Then
         Else
-            Session("NOTE_ID") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("NOTE_ID") = GridView1.SelectedRow.Cells(1).Text
             Session("bolAddingNewNote") = ""
         End If
 
@@ -474,7 +474,7 @@ Public Class WONotes
         If GridView1.Rows.Count > 0 Then
             GridView1.SelectedIndex = GridView1.Rows.Count - 1
 
-            Session("NOTE_ID") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("NOTE_ID") = GridView1.SelectedRow.Cells(1).Text
             PopulateNote()
         End If
 
@@ -569,7 +569,7 @@ Public Class WONotes
         Session("LookupItem") = ""
         ' Cell 1 of GridView3 holds the predefined NOTE_ID. It is kept in Session until OK is
         ' pressed.
-        Session("LookupItem") = Convert.ToString(GridView3.SelectedRow.Cells(1).Text)
+        Session("LookupItem") = GridView3.SelectedRow.Cells(1).Text
 
         ModalPopupExtender2.Show()
 

@@ -241,7 +241,7 @@ Public Class WOParts
             ' PopulatePart exits when this stays blank, which happens when the task has no parts.
             Session("Pts_Seq_No") = ""
             If GridView1.Rows.Count > 0 Then
-                Session("Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+                Session("Pts_Seq_No") = GridView1.SelectedRow.Cells(1).Text
                 ' Populate the screen with the Record data
                 PopulatePart()
             End If
@@ -312,7 +312,7 @@ Public Class WOParts
             ' On Error Resume Next covers only the read of the selected row; an error raised in
             ' PopulatePart below is not skipped.
             On Error Resume Next
-            Session("Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("Pts_Seq_No") = GridView1.SelectedRow.Cells(1).Text
             On Error GoTo 0
         End If
         ' Populate the screen with the Record data
@@ -322,7 +322,7 @@ Public Class WOParts
 
     Protected Sub GridView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridView1.SelectedIndexChanged
         Session("Pts_Seq_No") = ""
-        Session("Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Pts_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         ' Populate the screen with the Record data
         PopulatePart()
     End Sub
@@ -398,7 +398,7 @@ Public Class WOParts
             GridView1.SelectedIndex = x
         End If
         Session("Pts_Seq_No") = ""
-        Session("Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Pts_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         Session("bolAddingNewPart") = ""
         Session("bolSaveButtonClicked") = ""
     End Sub
@@ -497,7 +497,7 @@ Public Class WOParts
         ' non-numeric value there reads as 0 and gives 10.
         If GridView1.Rows.Count > 0 Then
             GridView1.SelectedIndex = GridView1.Rows.Count - 1
-            Session("Nxt_Pts_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("Nxt_Pts_Seq_No") = GridView1.SelectedRow.Cells(1).Text
             Session("Nxt_Pts_Seq_No") = Convert.ToString(Val(Session("Nxt_Pts_Seq_No")) + 10)
         Else
             Session("Nxt_Pts_Seq_No") = "10"
@@ -550,7 +550,7 @@ Public Class WOParts
     ''' </summary>
     Protected Sub GridView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridView2.SelectedIndexChanged
         Session("LookupItem") = ""
-        Session("LookupItem") = Trim(Convert.ToString(GridView2.SelectedRow.Cells(1).Text))
+        Session("LookupItem") = Trim(GridView2.SelectedRow.Cells(1).Text)
         ModalPopupExtender1.Show()
     End Sub
 
@@ -579,7 +579,7 @@ Public Class WOParts
 
     Protected Sub GridView3_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridView3.SelectedIndexChanged
         Session("LookupItem") = ""
-        Session("LookupItem") = Trim(Convert.ToString(GridView3.SelectedRow.Cells(1).Text))
+        Session("LookupItem") = Trim(GridView3.SelectedRow.Cells(1).Text)
         ModalPopupExtender2.Show()
     End Sub
 
