@@ -555,7 +555,7 @@ GetOut:
     ''' <summary>
     ''' Site names are kept in upper case.
     ''' </summary>
-    Protected Sub txtLocation_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
+    Protected Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
         txtName.Text = UCase(txtName.Text)
     End Sub
     Protected Sub gridView2_CustomCallback(ByVal sender As System.Object, ByVal e As System.Web.UI.WebControls.GridViewCommandEventArgs)
