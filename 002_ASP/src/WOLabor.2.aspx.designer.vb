@@ -1,5 +1,0 @@
-Partial Public Class WOLabor
-    Inherits System.Web.UI.Page
-    Implements System.Web.SessionState.IRequiresSessionState
-
-End Class
