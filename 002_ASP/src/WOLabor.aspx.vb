@@ -203,19 +203,19 @@ Partial Public Class WOLabor
 
                 conn.Open() 'Open DB connection
                 strSQL = "DELETE FROM [WO_LABOR] WHERE ([WORK_ORDER_NO] = @WO_NO and [TASK_SEQ_NO] = @TASK_SEQ_NO and [LBR_SEQ_NO] = @LBR_SEQ_NO)"
-                Dim intitial_cat As SqlCommand
-                intitial_cat = New SqlCommand(strSQL, conn)
-                intitial_cat = conn.CreateCommand
-                intitial_cat.CommandText = strSQL
-                intitial_cat.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-                intitial_cat.Parameters.AddWithValue("@TASK_SEQ_NO", Session("Task_Seq_No") & "")
+                Dim WOLaborSqlCmd As SqlCommand
+                WOLaborSqlCmd = New SqlCommand(strSQL, conn)
+                WOLaborSqlCmd = conn.CreateCommand
+                WOLaborSqlCmd.CommandText = strSQL
+                WOLaborSqlCmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
+                WOLaborSqlCmd.Parameters.AddWithValue("@TASK_SEQ_NO", Session("Task_Seq_No") & "")
                 ' The key comes from the clicked row, not from the row currently selected. So a
                 ' delete can remove an entry other than the one being edited.
-                intitial_cat.Parameters.AddWithValue("@LBR_SEQ_NO", row.Cells(1).Text & "")
-                rowCnt = intitial_cat.ExecuteNonQuery() 'Delete the selected WO_LABOR row
+                WOLaborSqlCmd.Parameters.AddWithValue("@LBR_SEQ_NO", row.Cells(1).Text & "")
+                rowCnt = WOLaborSqlCmd.ExecuteNonQuery() 'Delete the selected WO_LABOR row
                 conn.Close()
                 conn.Dispose()
-                intitial_cat.Dispose()
+                WOLaborSqlCmd.Dispose()
             End Using
         End If
 
