@@ -548,21 +548,20 @@ Partial Class WOSummary
 
     End Sub
     ''' <summary>
-    ''' Returns hours even though the variable is named for minutes. On Error Resume Next skips any
-    ''' failing statement and continues with the next one. If any of the four inputs is not a date,
-    ''' the function returns 0.
+    ''' Returns hours. On Error Resume Next skips any failing statement and continues with the next
+    ''' one. If any of the four inputs is not a date, the function returns 0.
     ''' </summary>
     Private Function CalcDfltHoursToBill(ByVal strStartDate As String, ByVal strStartTime As String, ByVal strStopDate As String, ByVal strStopTime As String) As Double
         On Error Resume Next
         Dim dtStart As Date
         Dim dtStop As Date
         Dim strSQLNext As String
-        Dim dblRentalMinutes As Double
+        Dim dblHoursToBill As Double
         If IsDate(strStartDate) = True And IsDate(strStartTime) = True And IsDate(strStopDate) = True And IsDate(strStopTime) = True Then
             dtStart = DateValue(strStartDate) & " " & TimeValue(strStartTime)
             dtStop = DateValue(strStopDate) & " " & TimeValue(strStopTime)
-            dblRentalMinutes = DateDiff(DateInterval.Minute, dtStart, dtStop)
-            dblRentalMinutes = dblRentalMinutes / 60
+            dblHoursToBill = DateDiff(DateInterval.Minute, dtStart, dtStop)
+            dblHoursToBill = dblHoursToBill / 60
         Else
             Exit Function
         End If
@@ -584,11 +583,11 @@ Partial Class WOSummary
                 ' Example: 9:00 to 10:10 is 70 min, or 1.17 h. A 30-minute minimum leaves it as
                 ' is, and a 15-minute increment rounds it up to 1.25. Twenty minutes (0.33 h)
                 ' would first be raised to 0.5 by the minimum.
-                dblRentalMinutes = Math.Round(dblRentalMinutes, 2)
-                If dblRentalMinutes < FixNull(ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1).Item("MIN_LBR_TIME_REG")) / 60 Then
-                    dblRentalMinutes = FixNull(ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1).Item("MIN_LBR_TIME_REG")) / 60
+                dblHoursToBill = Math.Round(dblHoursToBill, 2)
+                If dblHoursToBill < FixNull(ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1).Item("MIN_LBR_TIME_REG")) / 60 Then
+                    dblHoursToBill = FixNull(ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1).Item("MIN_LBR_TIME_REG")) / 60
                 End If
-                dblRentalMinutes = RoundTimeForIncr(FixNull(ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1).Item("LBR_TIME_INCR_REG")) / 60, dblRentalMinutes)
+                dblHoursToBill = RoundTimeForIncr(FixNull(ds2.Tables(0).Rows(ds2.Tables(0).Rows.Count - 1).Item("LBR_TIME_INCR_REG")) / 60, dblHoursToBill)
             End If
             sqlconn.Close()
             sqlconn.Dispose()
@@ -598,7 +597,7 @@ Partial Class WOSummary
         End Using
 
 
-        Return Math.Round(dblRentalMinutes, 2)
+        Return Math.Round(dblHoursToBill, 2)
     End Function
     ''' <summary>
     ''' Null becomes 0 and anything else goes through Val, so text that does not start with a number
