@@ -164,22 +164,22 @@ Partial Class WODetails
     End Sub
     Protected Sub ButtonLabor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonLabor.Click
         ' vb to send parameters to server via session for labor, parts, notes
-        Session("Task_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Task_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         Server.Transfer("WOLabor.aspx", True)
     End Sub
     Protected Sub ButtonNotes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonNotes.Click
         ' vb to send parameters to server via session for labor, parts, notes
-        Session("Task_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Task_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         Server.Transfer("WONotes.aspx", True)
     End Sub
     Protected Sub ButtonParts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonParts.Click
         ' vb to send parameters to server via session for labor, parts, notes
-        Session("Task_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Task_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         Server.Transfer("WOParts.aspx", True)
     End Sub
     Protected Sub ButtonSummary_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSummary.Click
         ' vb to send parameters to server via session for labor, parts, notes
-        Session("Task_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Task_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         Server.Transfer("WOSummary.aspx", True)
     End Sub
     Protected Sub GridView1_RowCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewCommandEventArgs) Handles GridView1.RowCommand
@@ -192,7 +192,7 @@ Partial Class WODetails
 
             ' Cells(1) must stay the Task_Seq_No column; the value is read from the rendered cell
             ' text.
-            txtEqpHiddenTaskSeq.Text = Convert.ToString(GridView1.Rows(index).Cells(1).Text)
+            txtEqpHiddenTaskSeq.Text = GridView1.Rows(index).Cells(1).Text
             PopulateEqpEdit()
             ModalPopupExtender1.Show()
         End If

@@ -55,7 +55,7 @@ Partial Public Class WOLabor
     Protected Sub GridView3_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridView3.SelectedIndexChanged
         Session("LookupItem") = ""
         ' Cells(1) must hold the value that OkPNoteButton_Click matches against NOTE_ID.
-        Session("LookupItem") = Convert.ToString(GridView3.SelectedRow.Cells(1).Text)
+        Session("LookupItem") = GridView3.SelectedRow.Cells(1).Text
         ModalPopupExtender2.Show()
     End Sub
 

@@ -251,7 +251,7 @@ Partial Public Class WOLabor
             ' The last grid row is taken as the new entry. That holds only if the grid lists
             ' entries in ascending sequence, and cell 1 must hold the labour sequence number.
             GridView1.SelectedIndex = GridView1.Rows.Count - 1
-            Session("Lbr_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("Lbr_Seq_No") = GridView1.SelectedRow.Cells(1).Text
             Call PopulateLabor()
         End If
     End Sub

@@ -139,7 +139,7 @@ Partial Public Class WOLabor
                 GridView1.SelectedIndex = GridView1.Rows.Count - 1
                 ' The second grid cell is read as the labour sequence number. Reordering the grid
                 ' columns changes which key is loaded, saved or deleted.
-                Session("Lbr_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+                Session("Lbr_Seq_No") = GridView1.SelectedRow.Cells(1).Text
 
                 PopulateLabor()
             End If
@@ -224,13 +224,13 @@ Partial Public Class WOLabor
         ' deleted number, PopulateLabor finds no row, and the fields stay blank.
         If GridView1.Rows.Count > 0 Then
             Session("Lbr_Seq_No") = ""
-            Session("Lbr_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("Lbr_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         End If
         PopulateLabor()
     End Sub
     Protected Sub GridView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridView1.SelectedIndexChanged
         Session("Lbr_Seq_No") = ""
-        Session("Lbr_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+        Session("Lbr_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         PopulateLabor()
     End Sub
     Protected Sub PopulateLabor()
@@ -349,7 +349,7 @@ Partial Public Class WOLabor
         If GridView1.Rows.Count = 0 Then
             Return
         Else
-            Session("Lbr_Seq_No") = Convert.ToString(GridView1.SelectedRow.Cells(1).Text)
+            Session("Lbr_Seq_No") = GridView1.SelectedRow.Cells(1).Text
         End If
     End Sub
     Protected Sub ButtonStartNow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonStartNow.Click
