@@ -399,14 +399,14 @@ Partial Public Class WOLabor
             Dim ConnectString As String
             Dim dteStart As Date
             Dim dteStop As Date
-            Dim intHrsToBill As Double
+            Dim dblHrsToBill As Double
             ' Date and time are joined as text and converted back. For example, 9:00 to 10:45 on
             ' the same day gives 105 minutes, which is 1.75 hours. A stop before the start gives
             ' negative hours.
             dteStart = DateValue(txtStartDate.Text) & " " & TimeValue(txtStartTime.Text)
             dteStop = DateValue(txtStopDate.Text) & " " & TimeValue(txtStopTime.Text)
-            intHrsToBill = DateDiff(DateInterval.Minute, dteStart, dteStop)
-            intHrsToBill = intHrsToBill / 60.0#
+            dblHrsToBill = DateDiff(DateInterval.Minute, dteStart, dteStop)
+            dblHrsToBill = dblHrsToBill / 60.0#
             '2014.11.07  The hrs to bill must be based on 60ths, not 100ths
 
             ' Now, set the ToBill to the appropriate minimum
@@ -425,20 +425,20 @@ Partial Public Class WOLabor
                 If DS.Tables(0).Rows.Count > 0 Then   'there is an invoicing code override
 
                     ' Hours are rounded to hundredths before the minimum is applied.
-                    intHrsToBill = Math.Round(intHrsToBill, 2)
+                    dblHrsToBill = Math.Round(dblHrsToBill, 2)
 
                     ' Minimums and increments are stored in minutes and divided by 60. A minimum
                     ' of 120 raises 1.75 hours to 2.0. A NULL minimum becomes 0 and so sets no
                     ' floor. Item 3 and no selection use the regular settings.
                     If RadioButtonList1.SelectedIndex = 2 Then  'Dispatch or temp help-I.E; SPECIAL
-                        If intHrsToBill < FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_SPEC")) / 60.0# Then intHrsToBill = FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_SPEC")) / 60.0#
-                        intHrsToBill = RoundTimeForIncr(FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("LBR_TIME_INCR_SPEC")) / 60.0#, intHrsToBill)
+                        If dblHrsToBill < FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_SPEC")) / 60.0# Then dblHrsToBill = FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_SPEC")) / 60.0#
+                        dblHrsToBill = RoundTimeForIncr(FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("LBR_TIME_INCR_SPEC")) / 60.0#, dblHrsToBill)
                     ElseIf RadioButtonList1.SelectedIndex = 1 Then  'OverTime
-                        If intHrsToBill < FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_OT")) / 60.0# Then intHrsToBill = FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_OT")) / 60.0#
-                        intHrsToBill = RoundTimeForIncr(FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("LBR_TIME_INCR_OT")) / 60.0#, intHrsToBill)
+                        If dblHrsToBill < FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_OT")) / 60.0# Then dblHrsToBill = FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_OT")) / 60.0#
+                        dblHrsToBill = RoundTimeForIncr(FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("LBR_TIME_INCR_OT")) / 60.0#, dblHrsToBill)
                     Else
-                        If intHrsToBill < FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_REG")) / 60.0# Then intHrsToBill = FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_REG")) / 60.0#
-                        intHrsToBill = RoundTimeForIncr(FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("LBR_TIME_INCR_REG")) / 60.0#, intHrsToBill)
+                        If dblHrsToBill < FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_REG")) / 60.0# Then dblHrsToBill = FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("MIN_LBR_TIME_REG")) / 60.0#
+                        dblHrsToBill = RoundTimeForIncr(FixNull(DS.Tables(0).Rows(DS.Tables(0).Rows.Count - 1)("LBR_TIME_INCR_REG")) / 60.0#, dblHrsToBill)
                     End If
                 End If
                 connection.Close()
@@ -448,7 +448,7 @@ Partial Public Class WOLabor
                 Adapter.Dispose()
             End Using
             ' Assigning the Double to Text formats it with the current culture.
-            txtHrsToBill.Text = Math.Round(intHrsToBill, 2)
+            txtHrsToBill.Text = Math.Round(dblHrsToBill, 2)
             'Take advantage of the RoundTimeforIncr Function to calculate the HrsToBill
         End If
     End Sub
