@@ -959,7 +959,7 @@ Partial Class WOSummary
             Dim ds As New DataSet
             Dim ds2 As New DataSet
             Dim ds3 As New DataSet
-            Dim da7 As New SqlDataAdapter(cmd)
+            Dim da As New SqlDataAdapter(cmd)
             Dim strTemp As String
 
             ' "No longer" messages are sent only if the old code has EMAIL_CHNG_FROM_FLG = "Y", and
@@ -976,13 +976,13 @@ Partial Class WOSummary
                 & "EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 " _
                 & "from STATUS_CODE where code = @CODE"
                 ds.Dispose()
-                da7.Dispose()
+                da.Dispose()
                 cmd.CommandText = strSQLNext
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODE", strOrigStatus)
-                da7.SelectCommand = cmd
+                da.SelectCommand = cmd
                 ds.Clear()
-                da7.Fill(ds)
+                da.Fill(ds)
                 If ds.Tables(0).Rows.Count > 0 Then
                     If ds.Tables(0).Rows(0)("EMAIL_CHNG_FROM_FLG") & "" = "Y" Then
                         'status emailing active
@@ -1002,13 +1002,13 @@ Partial Class WOSummary
                                     strSQLNext = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CUST_NO"
                                 End If
                                 ds2.Dispose()
-                                da7.Dispose()
+                                da.Dispose()
                                 cmd7.CommandText = strSQLNext
                                 cmd7.Parameters.Clear()
                                 cmd7.Parameters.AddWithValue("@CUST_NO", lblCustNo.Text)
-                                da7.SelectCommand = cmd7
+                                da.SelectCommand = cmd7
                                 ds2.Clear()
-                                da7.Fill(ds2)
+                                da.Fill(ds2)
                                 ' On GP the query returns PHONE1 and no branch sends to it, so GP
                                 ' customers without a contact email get no message.
                                 If ds2.Tables(0).Rows.Count > 0 Then
@@ -1032,23 +1032,23 @@ Partial Class WOSummary
                             ' The tech is the one on the labor line with the highest LBR_SEQ_NO.
                             strSQLNext = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WO_NO order by LBR_SEQ_NO DESC"
                             ds2.Dispose()
-                            da7.Dispose()
+                            da.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-                            da7.SelectCommand = cmd
+                            da.SelectCommand = cmd
                             ds2.Clear()
-                            da7.Fill(ds2)
+                            da.Fill(ds2)
                             If ds2.Tables(0).Rows.Count > 0 Then
                                 strSQLNext = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TECH_ID"
                                 ds3.Dispose()
-                                da7.Dispose()
+                                da.Dispose()
                                 cmd.CommandText = strSQLNext
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("@TECH_ID", ds2.Tables(0).Rows(0)("Tech_ID") & "")
-                                da7.SelectCommand = cmd
+                                da.SelectCommand = cmd
                                 ds3.Clear()
-                                da7.Fill(ds3)
+                                da.Fill(ds3)
                                 If ds3.Tables(0).Rows.Count > 0 Then
                                     If ds3.Tables(0).Rows(0)("EMAIL_ADRS") & "" > "" Then
                                         clsUtilities.SendAnEmail(ds3.Tables(0).Rows(0)("EMAIL_ADRS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
@@ -1060,13 +1060,13 @@ Partial Class WOSummary
                         If ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FORM") & "" > "" Then
                             strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
                             ds2.Dispose()
-                            da7.Dispose()
+                            da.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@USER_ID", lblWOEntryUser.Text)
-                            da7.SelectCommand = cmd
+                            da.SelectCommand = cmd
                             ds2.Clear()
-                            da7.Fill(ds2)
+                            da.Fill(ds2)
                             If ds2.Tables(0).Rows.Count > 0 Then
                                 If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
@@ -1077,13 +1077,13 @@ Partial Class WOSummary
                         If ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FORM") & "" > "" Then
                             strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
                             ds2.Dispose()
-                            da7.Dispose()
+                            da.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@USER_ID", lblWOLastMaintUser.Text)
-                            da7.SelectCommand = cmd
+                            da.SelectCommand = cmd
                             ds2.Clear()
-                            da7.Fill(ds2)
+                            da.Fill(ds2)
                             If ds2.Tables(0).Rows.Count > 0 Then
                                 If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
@@ -1115,13 +1115,13 @@ Partial Class WOSummary
                 & "EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 " _
                 & "from STATUS_CODE where code = @CODE"
                 ds.Dispose()
-                da7.Dispose()
+                da.Dispose()
                 cmd.CommandText = strSQLNext
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@CODE", strNewStatus)
-                da7.SelectCommand = cmd
+                da.SelectCommand = cmd
                 ds.Clear()
-                da7.Fill(ds)
+                da.Fill(ds)
                 If ds.Tables(0).Rows.Count > 0 Then
                     If ds.Tables(0).Rows(0)("EMAIL_CHNG_TO_FLG") & "" = "Y" Then
                         'customer
@@ -1138,13 +1138,13 @@ Partial Class WOSummary
                                     strSQLNext = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CUST_NO"
                                 End If
                                 ds2.Dispose()
-                                da7.Dispose()
+                                da.Dispose()
                                 cmd7.CommandText = strSQLNext
                                 cmd7.Parameters.Clear()
                                 cmd7.Parameters.AddWithValue("@CUST_NO", lblCustNo.Text)
-                                da7.SelectCommand = cmd7
+                                da.SelectCommand = cmd7
                                 ds2.Clear()
-                                da7.Fill(ds2)
+                                da.Fill(ds2)
                                 If ds2.Tables(0).Rows.Count > 0 Then
                                     If Session("Platform") = "PBS" Then
                                         If ds2.Tables(0).Rows(0)("PRIMARY_EMAIL") & "" > "" Then
@@ -1162,23 +1162,23 @@ Partial Class WOSummary
                         If ds.Tables(0).Rows(0)("EMAIL_TECH_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_TECH_FORM") & "" > "" Then
                             strSQLNext = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WO_NO order by LBR_SEQ_NO DESC"
                             ds2.Dispose()
-                            da7.Dispose()
+                            da.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@WO_NO", Session("WO_NO") & "")
-                            da7.SelectCommand = cmd
+                            da.SelectCommand = cmd
                             ds2.Clear()
-                            da7.Fill(ds2)
+                            da.Fill(ds2)
                             If ds2.Tables(0).Rows.Count > 0 Then
                                 strSQLNext = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TECH_ID"
                                 ds3.Dispose()
-                                da7.Dispose()
+                                da.Dispose()
                                 cmd.CommandText = strSQLNext
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("@TECH_ID", ds2.Tables(0).Rows(0)("TECH_ID") & "")
-                                da7.SelectCommand = cmd
+                                da.SelectCommand = cmd
                                 ds3.Clear()
-                                da7.Fill(ds3)
+                                da.Fill(ds3)
                                 If ds3.Tables(0).Rows.Count > 0 Then
                                     If ds3.Tables(0).Rows(0)("EMAIL_ADRS") & "" > "" Then
                                         clsUtilities.SendAnEmail(ds3.Tables(0).Rows(0)("EMAIL_ADRS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
@@ -1190,13 +1190,13 @@ Partial Class WOSummary
                         If ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_ENTRY_USER_FORM") & "" > "" Then
                             strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
                             ds2.Dispose()
-                            da7.Dispose()
+                            da.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@USER_ID", lblWOEntryUser.Text)
-                            da7.SelectCommand = cmd
+                            da.SelectCommand = cmd
                             ds2.Clear()
-                            da7.Fill(ds2)
+                            da.Fill(ds2)
                             If ds2.Tables(0).Rows.Count > 0 Then
                                 If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
@@ -1207,13 +1207,13 @@ Partial Class WOSummary
                         If ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FLG") & "" = "Y" And ds.Tables(0).Rows(0)("EMAIL_LAST_USER_FORM") & "" > "" Then
                             strSQLNext = "select EMAIL_ADDRESS from SP_USER where USER_ID = @USER_ID"
                             ds2.Dispose()
-                            da7.Dispose()
+                            da.Dispose()
                             cmd.CommandText = strSQLNext
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@USER_ID", lblWOLastMaintUser.Text)
-                            da7.SelectCommand = cmd
+                            da.SelectCommand = cmd
                             ds2.Clear()
-                            da7.Fill(ds2)
+                            da.Fill(ds2)
                             If ds2.Tables(0).Rows.Count > 0 Then
                                 If ds2.Tables(0).Rows(0)("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(ds2.Tables(0).Rows(0)("EMAIL_ADDRESS"), strTemp, lblTaxAmt.Text, lblBalDue.Text)
