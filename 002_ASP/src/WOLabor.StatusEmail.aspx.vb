@@ -32,7 +32,7 @@ Partial Class WOLabor
             Dim dsData4 As New DataSet
             Dim dsData3 As New DataSet
             'Create new DataAdapter
-            Dim objCustomerData As SqlDataAdapter = New SqlDataAdapter(objCommandOk)
+            Dim objDataAdapter As SqlDataAdapter = New SqlDataAdapter(objCommandOk)
 
             Dim strMsg As String
             'Contact person email on Labor grid should take higher priority than the declared customer primary email
@@ -48,17 +48,17 @@ Partial Class WOLabor
 
                 strSQL = "select DESCRIPTION, EMAIL_CHNG_FROM_FLG, EMAIL_CUST_FLG, EMAIL_CUST_FORM, EMAIL_TECH_FLG, EMAIL_TECH_FORM, EMAIL_ENTRY_USER_FLG, EMAIL_ENTRY_USER_FORM, EMAIL_LAST_USER_FLG, EMAIL_LAST_USER_FORM, EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 from STATUS_CODE where code = @Code"
                 dsData.Dispose()
-                objCustomerData.Dispose()
+                objDataAdapter.Dispose()
                 objCommandOk.CommandText = strSQL
                 ' The command is reused for every query. Clearing drops the previous parameter, so
                 ' @Code is not declared twice when the second block runs.
                 objCommandOk.Parameters.Clear()
                 objCommandOk.Parameters.AddWithValue("@Code", strOrigStatus)
-                objCustomerData.SelectCommand = objCommandOk
+                objDataAdapter.SelectCommand = objCommandOk
                 ' Fill appends rows to an existing table. Without this Clear, Rows(0) could still be
                 ' the row from an earlier query.
                 dsData.Clear()
-                objCustomerData.Fill(dsData)
+                objDataAdapter.Fill(dsData)
                 ' An unknown status code returns no row, and then nothing is sent for this half.
                 If dsData.Tables(0).Rows.Count > 0 Then
                     If dsData.Tables(0).Rows(0).Item("EMAIL_CHNG_FROM_FLG") & "" = "Y" Then
@@ -83,17 +83,17 @@ Partial Class WOLabor
                                     strSQL = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CustNo"
                                 End If
                                 dsData4.Dispose()
-                                objCustomerData.Dispose()
+                                objDataAdapter.Dispose()
                                 ' The customer master table lives in the DBName database, so this
                                 ' lookup runs on objCommand, not objCommandOk.
                                 objCommand.CommandText = strSQL
                                 objCommand.Parameters.Clear()
                                 objCommand.Parameters.AddWithValue("@CustNo", lblCustNo.Text & "")
-                                objCustomerData.SelectCommand = objCommand
+                                objDataAdapter.SelectCommand = objCommand
                                 ' dsData4 is reused for customer, labor and user lookups. Clearing it
                                 ' keeps Rows(0) pointing at the current result.
                                 dsData4.Clear()
-                                objCustomerData.Fill(dsData4)
+                                objDataAdapter.Fill(dsData4)
 
                                 If dsData4.Tables(0).Rows.Count > 0 Then
                                     If Session("Platform") = "PBS" Then
@@ -117,26 +117,26 @@ Partial Class WOLabor
                             ' the order has no labor lines, no technician email is sent.
                             strSQL = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WONo order by LBR_SEQ_NO DESC"
                             dsData4.Dispose()
-                            objCustomerData.Dispose()
+                            objDataAdapter.Dispose()
                             objCommandOk.CommandText = strSQL
                             objCommandOk.Parameters.Clear()
                             objCommandOk.Parameters.AddWithValue("@WONo", Session("WO_NO") & "")
-                            objCustomerData.SelectCommand = objCommandOk
+                            objDataAdapter.SelectCommand = objCommandOk
                             dsData4.Clear()
-                            objCustomerData.Fill(dsData4)
+                            objDataAdapter.Fill(dsData4)
                             ' No labor row means no technician to look up.
                             If dsData4.Tables(0).Rows.Count > 0 Then
                                 strSQL = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TechID"
                                 dsData3.Dispose()
-                                objCustomerData.Dispose()
+                                objDataAdapter.Dispose()
                                 objCommandOk.CommandText = strSQL
                                 objCommandOk.Parameters.Clear()
                                 ' DataRow lookup by name falls back to a case-insensitive match, so
                                 ' "Tech_ID" finds the TECH_ID column.
                                 objCommandOk.Parameters.AddWithValue("@TechID", dsData4.Tables(0).Rows(0).Item("Tech_ID") & "")
-                                objCustomerData.SelectCommand = objCommandOk
+                                objDataAdapter.SelectCommand = objCommandOk
                                 dsData3.Clear()
-                                objCustomerData.Fill(dsData3)
+                                objDataAdapter.Fill(dsData3)
                                 ' A TECH_ID with no SVC_TECH row, or with a blank EMAIL_ADRS, sends
                                 ' nothing.
                                 If dsData3.Tables(0).Rows.Count > 0 Then
@@ -153,13 +153,13 @@ Partial Class WOLabor
                             ' lblWOEntryUser.
                             strSQL = "select EMAIL_ADDRESS from SP_USER where USER_ID = @UserID"
                             dsData4.Dispose()
-                            objCustomerData.Dispose()
+                            objDataAdapter.Dispose()
                             objCommandOk.CommandText = strSQL
                             objCommandOk.Parameters.Clear()
                             objCommandOk.Parameters.AddWithValue("@UserID", lblWOEntryUser.Text & "")
-                            objCustomerData.SelectCommand = objCommandOk
+                            objDataAdapter.SelectCommand = objCommandOk
                             dsData4.Clear()
-                            objCustomerData.Fill(dsData4)
+                            objDataAdapter.Fill(dsData4)
                             ' A user ID missing from SP_USER, or one with a blank address, is skipped
                             ' silently.
                             If dsData4.Tables(0).Rows.Count > 0 Then
@@ -175,13 +175,13 @@ Partial Class WOLabor
                             ' receives this message twice.
                             strSQL = "select EMAIL_ADDRESS from SP_USER where USER_ID = @UserID"
                             dsData4.Dispose()
-                            objCustomerData.Dispose()
+                            objDataAdapter.Dispose()
                             objCommandOk.CommandText = strSQL
                             objCommandOk.Parameters.Clear()
                             objCommandOk.Parameters.AddWithValue("@UserID", lblWOLastMaintUser.Text & "")
-                            objCustomerData.SelectCommand = objCommandOk
+                            objDataAdapter.SelectCommand = objCommandOk
                             dsData4.Clear()
-                            objCustomerData.Fill(dsData4)
+                            objDataAdapter.Fill(dsData4)
                             If dsData4.Tables(0).Rows.Count > 0 Then
                                 If dsData4.Tables(0).Rows(0).Item("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(dsData4.Tables(0).Rows(0).Item("EMAIL_ADDRESS"), strMsg, CDbl(lblTaxAmt.Text), CDbl(lblBalDue.Text))
@@ -218,15 +218,15 @@ Partial Class WOLabor
 
                 strSQL = "select DESCRIPTION, EMAIL_CHNG_TO_FLG, EMAIL_CUST_FLG, EMAIL_CUST_FORM, EMAIL_TECH_FLG, EMAIL_TECH_FORM, EMAIL_ENTRY_USER_FLG, EMAIL_ENTRY_USER_FORM, EMAIL_LAST_USER_FLG, EMAIL_LAST_USER_FORM, EMAIL_THIS_ADDR, EMAIL_THIS_FORM, EMAIL_THIS_ADDR_2, EMAIL_THIS_FORM_2 from STATUS_CODE where code = @Code"
                 dsData.Dispose()
-                objCustomerData.Dispose()
+                objDataAdapter.Dispose()
                 objCommandOk.CommandText = strSQL
                 ' This clears the @Code added in the leaving block before the new status code is
                 ' bound.
                 objCommandOk.Parameters.Clear()
                 objCommandOk.Parameters.AddWithValue("@Code", strNewStatus)
-                objCustomerData.SelectCommand = objCommandOk
+                objDataAdapter.SelectCommand = objCommandOk
                 dsData.Clear()
-                objCustomerData.Fill(dsData)
+                objDataAdapter.Fill(dsData)
                 If dsData.Tables(0).Rows.Count > 0 Then
                     If dsData.Tables(0).Rows(0).Item("EMAIL_CHNG_TO_FLG") & "" = "Y" Then
                         'Send Customer Email?
@@ -246,13 +246,13 @@ Partial Class WOLabor
                                     strSQL = "Select EMAIL_ADRS_1 from AR_CUST where CUST_NO = @CustNo"
                                 End If
                                 dsData4.Dispose()
-                                objCustomerData.Dispose()
+                                objDataAdapter.Dispose()
                                 objCommand.CommandText = strSQL
                                 objCommand.Parameters.Clear()
                                 objCommand.Parameters.AddWithValue("@CustNo", lblCustNo.Text & "")
-                                objCustomerData.SelectCommand = objCommand
+                                objDataAdapter.SelectCommand = objCommand
                                 dsData4.Clear()
-                                objCustomerData.Fill(dsData4)
+                                objDataAdapter.Fill(dsData4)
                                 If dsData4.Tables(0).Rows.Count > 0 Then
                                     If Session("Platform") = "PBS" Then
                                         If dsData4.Tables(0).Rows(0).Item("PRIMARY_EMAIL") & "" > "" Then
@@ -274,23 +274,23 @@ Partial Class WOLabor
                             ' labor line is used.
                             strSQL = "select top 1 TECH_ID from WO_LABOR where WORK_ORDER_NO = @WONo order by LBR_SEQ_NO DESC"
                             dsData4.Dispose()
-                            objCustomerData.Dispose()
+                            objDataAdapter.Dispose()
                             objCommandOk.CommandText = strSQL
                             objCommandOk.Parameters.Clear()
                             objCommandOk.Parameters.AddWithValue("@WONo", Session("WO_NO") & "")
-                            objCustomerData.SelectCommand = objCommandOk
+                            objDataAdapter.SelectCommand = objCommandOk
                             dsData4.Clear()
-                            objCustomerData.Fill(dsData4)
+                            objDataAdapter.Fill(dsData4)
                             If dsData4.Tables(0).Rows.Count > 0 Then
                                 strSQL = "select EMAIL_ADRS from SVC_TECH where TECH_ID = @TechID"
                                 dsData3.Dispose()
-                                objCustomerData.Dispose()
+                                objDataAdapter.Dispose()
                                 objCommandOk.CommandText = strSQL
                                 objCommandOk.Parameters.Clear()
                                 objCommandOk.Parameters.AddWithValue("@TechID", dsData4.Tables(0).Rows(0).Item("TECH_ID") & "")
-                                objCustomerData.SelectCommand = objCommandOk
+                                objDataAdapter.SelectCommand = objCommandOk
                                 dsData3.Clear()
-                                objCustomerData.Fill(dsData3)
+                                objDataAdapter.Fill(dsData3)
                                 If dsData3.Tables(0).Rows.Count > 0 Then
 
                                     If dsData3.Tables(0).Rows(0).Item("EMAIL_ADRS") & "" > "" Then
@@ -304,13 +304,13 @@ Partial Class WOLabor
                         If (dsData.Tables(0).Rows(0).Item("EMAIL_ENTRY_USER_FLG") & "" = "Y") And (dsData.Tables(0).Rows(0).Item("EMAIL_ENTRY_USER_FORM") & "" > "") Then
                             strSQL = "select EMAIL_ADDRESS from SP_USER where USER_ID = @UserID"
                             dsData4.Dispose()
-                            objCustomerData.Dispose()
+                            objDataAdapter.Dispose()
                             objCommandOk.CommandText = strSQL
                             objCommandOk.Parameters.Clear()
                             objCommandOk.Parameters.AddWithValue("@UserID", lblWOEntryUser.Text & "")
-                            objCustomerData.SelectCommand = objCommandOk
+                            objDataAdapter.SelectCommand = objCommandOk
                             dsData4.Clear()
-                            objCustomerData.Fill(dsData4)
+                            objDataAdapter.Fill(dsData4)
                             If dsData4.Tables(0).Rows.Count > 0 Then
                                 If dsData4.Tables(0).Rows(0).Item("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(dsData4.Tables(0).Rows(0).Item("EMAIL_ADDRESS"), strMsg, CDbl(lblTaxAmt.Text), CDbl(lblBalDue.Text))
@@ -324,13 +324,13 @@ Partial Class WOLabor
                             ' reflect the order as shown on the page.
                             strSQL = "select EMAIL_ADDRESS from SP_USER where USER_ID = @UserID"
                             dsData4.Dispose()
-                            objCustomerData.Dispose()
+                            objDataAdapter.Dispose()
                             objCommandOk.CommandText = strSQL
                             objCommandOk.Parameters.Clear()
                             objCommandOk.Parameters.AddWithValue("@UserID", lblWOLastMaintUser.Text & "")
-                            objCustomerData.SelectCommand = objCommandOk
+                            objDataAdapter.SelectCommand = objCommandOk
                             dsData4.Clear()
-                            objCustomerData.Fill(dsData4)
+                            objDataAdapter.Fill(dsData4)
                             If dsData4.Tables(0).Rows.Count > 0 Then
                                 If dsData4.Tables(0).Rows(0).Item("EMAIL_ADDRESS") & "" > "" Then
                                     clsUtilities.SendAnEmail(dsData4.Tables(0).Rows(0).Item("EMAIL_ADDRESS"), strMsg, CDbl(lblTaxAmt.Text), CDbl(lblBalDue.Text))
