@@ -119,28 +119,28 @@ Partial Public Class WOEnter
 
     End Sub
     Protected Sub SaveWO()
-        Dim myAccessConnection As SqlConnection
+        Dim myConnection As SqlConnection
         Dim r As Integer
-        Dim strAccessSelect As String
+        Dim strSelect As String
         Dim nxtcallno As String
         Dim dfltLoggedCallStatus, dfltInvcCode As String
         Dim strDfltNotePrint, strDfltNotePrintOnInvoice As String
-        Dim myAccessCommand As SqlCommand
+        Dim myCommand As SqlCommand
 
         dfltLoggedCallStatus = "LOG"
         dfltInvcCode = ""
         strDfltNotePrint = "N"
         strDfltNotePrintOnInvoice = "N"
-        strAccessSelect = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("SVDBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
-        myAccessConnection = New SqlConnection(strAccessSelect)
+        strSelect = "Data Source=" & Session("DBServer") & ";Initial Catalog=" & Session("SVDBName") & ";Persist Security Info=True;User ID=" & Session("DBUserName") & ";Password=" & Session("DBUserPassword")
+        myConnection = New SqlConnection(strSelect)
         Try
-            myAccessConnection.Open()
+            myConnection.Open()
 
 ReadNextCallNo:
-            strAccessSelect = "select * from CONTROL_INFO where CTL_KEY = '1'"
-            myAccessCommand = New SqlCommand(strAccessSelect, myAccessConnection)
+            strSelect = "select * from CONTROL_INFO where CTL_KEY = '1'"
+            myCommand = New SqlCommand(strSelect, myConnection)
             Dim dSet As DataSet = New DataSet()
-            Dim sda As SqlDataAdapter = New SqlDataAdapter(myAccessCommand)
+            Dim sda As SqlDataAdapter = New SqlDataAdapter(myCommand)
             sda.Fill(dSet)
             ' Without a CONTROL_INFO row, the status stays "LOG", the invoicing code stays empty
             ' and the note print flags stay "N".
@@ -153,28 +153,28 @@ ReadNextCallNo:
             End If
 
             'increment nxt-call-no
-            strAccessSelect = "UPDATE [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[CONTROL_INFO] SET "
+            strSelect = "UPDATE [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[CONTROL_INFO] SET "
             ' The work order takes the number read above, and the counter stores that number plus
             ' one. For example, NXT_CALL_NO "1500" gives work order 1500 and leaves "1501". A
             ' non-numeric value makes CDbl throw before anything is written. The counter is only
             ' updated while it still holds the number read, so two saves at the same moment never
             ' take the same number: the one that finds it changed reads it again.
-            strAccessSelect = strAccessSelect & "[NXT_CALL_NO] = '" & CStr(CDbl(nxtcallno) + 1)
-            strAccessSelect = strAccessSelect & "' WHERE (CTL_KEY = '1' AND [NXT_CALL_NO] = @NxtCallNo)"
+            strSelect = strSelect & "[NXT_CALL_NO] = '" & CStr(CDbl(nxtcallno) + 1)
+            strSelect = strSelect & "' WHERE (CTL_KEY = '1' AND [NXT_CALL_NO] = @NxtCallNo)"
             dSet.Dispose()
-            myAccessCommand.CommandText = strAccessSelect
-            myAccessCommand.Parameters.AddWithValue("@NxtCallNo", nxtcallno & "")
+            myCommand.CommandText = strSelect
+            myCommand.Parameters.AddWithValue("@NxtCallNo", nxtcallno & "")
             sda.Dispose()
-            sda.SelectCommand = myAccessCommand
+            sda.SelectCommand = myCommand
             ' This update runs on its own, outside any transaction, before the inserts. If a later
             ' insert fails, the number is still used up and no work order holds it.
-            r = myAccessCommand.ExecuteNonQuery()
+            r = myCommand.ExecuteNonQuery()
             If r = 0 And nxtcallno > "" Then GoTo ReadNextCallNo
 
             ' ADDRESS_ID is written as the text "MAIN" including its double-quote characters,
             ' because the VB literal """MAIN""" yields "MAIN" with quotes inside the SQL single
             ' quotes.
-            strAccessSelect = "INSERT INTO [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[WORK_ORDER] (" & _
+            strSelect = "INSERT INTO [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[WORK_ORDER] (" & _
 "[WORK_ORDER_NO],[CUSTOMER],[ADDRESS_ID],[STATUS],[OPEN_DATE],[OPEN_TIME]," & _
 "[SVC_SITE_NAME],[SVC_ADDR_1],[SVC_ADDR_2],[SVC_CITY],[SVC_STATE],[SVC_ZIP_CODE]," & _
 "[CONTACT_1_NAME],[CONTACT_1_PHONE],[CONTACT_1_EMAIL],[TAX_CODE],[SALES_REP],[TERMS_CODE]," & _
@@ -193,43 +193,43 @@ ReadNextCallNo:
 
             ' A fresh command is used for each insert so the parameters of one statement do not
             ' carry over to the next.
-            myAccessCommand = myAccessConnection.CreateCommand()
-            myAccessCommand.CommandText = strAccessSelect
-            myAccessCommand.Parameters.AddWithValue("@CUSTOMER", txtCust.Text)
-            myAccessCommand.Parameters.AddWithValue("@SVC_SITE_NAME", txtName.Text)
-            myAccessCommand.Parameters.AddWithValue("@SVC_ADDR_1", txtAddr1.Text)
-            myAccessCommand.Parameters.AddWithValue("@SVC_ADDR_2", txtAddr2.Text)
-            myAccessCommand.Parameters.AddWithValue("@SVC_CITY", txtCity.Text)
-            myAccessCommand.Parameters.AddWithValue("@SVC_STATE", txtST.Text)
-            myAccessCommand.Parameters.AddWithValue("@SVC_ZIP_CODE", txtZip.Text)
-            myAccessCommand.Parameters.AddWithValue("@CONTACT_1_NAME", txtContact.Text)
-            myAccessCommand.Parameters.AddWithValue("@CONTACT_1_PHONE", txtPhone.Text)
-            myAccessCommand.Parameters.AddWithValue("@CONTACT_1_EMAIL", txtEmail.Text)
-            myAccessCommand.Parameters.AddWithValue("@TAX_CODE", txtTaxCode.Text)
-            myAccessCommand.Parameters.AddWithValue("@SALES_REP", txtSalesRep.Text)
-            myAccessCommand.Parameters.AddWithValue("@TERMS_CODE", txtTermsCode.Text)
+            myCommand = myConnection.CreateCommand()
+            myCommand.CommandText = strSelect
+            myCommand.Parameters.AddWithValue("@CUSTOMER", txtCust.Text)
+            myCommand.Parameters.AddWithValue("@SVC_SITE_NAME", txtName.Text)
+            myCommand.Parameters.AddWithValue("@SVC_ADDR_1", txtAddr1.Text)
+            myCommand.Parameters.AddWithValue("@SVC_ADDR_2", txtAddr2.Text)
+            myCommand.Parameters.AddWithValue("@SVC_CITY", txtCity.Text)
+            myCommand.Parameters.AddWithValue("@SVC_STATE", txtST.Text)
+            myCommand.Parameters.AddWithValue("@SVC_ZIP_CODE", txtZip.Text)
+            myCommand.Parameters.AddWithValue("@CONTACT_1_NAME", txtContact.Text)
+            myCommand.Parameters.AddWithValue("@CONTACT_1_PHONE", txtPhone.Text)
+            myCommand.Parameters.AddWithValue("@CONTACT_1_EMAIL", txtEmail.Text)
+            myCommand.Parameters.AddWithValue("@TAX_CODE", txtTaxCode.Text)
+            myCommand.Parameters.AddWithValue("@SALES_REP", txtSalesRep.Text)
+            myCommand.Parameters.AddWithValue("@TERMS_CODE", txtTermsCode.Text)
             ' & "" turns a missing TECH_ID into an empty string, so the parameter never gets a
             ' null.
-            myAccessCommand.Parameters.AddWithValue("@ENTRY_USER", Session("TECH_ID") & "")
-            myAccessCommand.Parameters.AddWithValue("@DISPATCH_NOTE", "Created remotely by " & Session("TECH_ID"))
+            myCommand.Parameters.AddWithValue("@ENTRY_USER", Session("TECH_ID") & "")
+            myCommand.Parameters.AddWithValue("@DISPATCH_NOTE", "Created remotely by " & Session("TECH_ID"))
 
-            r = myAccessCommand.ExecuteNonQuery()
+            r = myCommand.ExecuteNonQuery()
 
             ' Each order gets a single task, always with sequence number 10. MODEL, IS_REPAIR and
             ' IS_PM are left empty, ESTIMATED_TTR is 0, and INVOICING_CODE is the control default.
-            strAccessSelect = "INSERT INTO [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[WO_TASK] (" & _
+            strSelect = "INSERT INTO [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[WO_TASK] (" & _
 "[WORK_ORDER_NO],[TASK_SEQ_NO],[NAME],[MODEL],[SERIAL_NO]," & _
 "[DESCRIPTION],[INVOICING_CODE],[PROBLEM],[IS_REPAIR],[IS_PM],[ESTIMATED_TTR])" & _
 " VALUES ('" & nxtcallno & "'," & "10" & _
 ",@NAME,'" & "" & "',@SERIAL_NO," & _
 "@DESCRIPTION,'" & dfltInvcCode & "',@PROBLEM,'" & "" & "','" & "" & "'," & "0" & ")"
-            myAccessCommand = myAccessConnection.CreateCommand()
-            myAccessCommand.CommandText = strAccessSelect
-            myAccessCommand.Parameters.AddWithValue("@NAME", txtTaskName.Text)
-            myAccessCommand.Parameters.AddWithValue("@SERIAL_NO", txtEqpSerial.Text)
-            myAccessCommand.Parameters.AddWithValue("@DESCRIPTION", txtEqpDesc.Text)
-            myAccessCommand.Parameters.AddWithValue("@PROBLEM", txtSvcCode.Text)
-            r = myAccessCommand.ExecuteNonQuery()
+            myCommand = myConnection.CreateCommand()
+            myCommand.CommandText = strSelect
+            myCommand.Parameters.AddWithValue("@NAME", txtTaskName.Text)
+            myCommand.Parameters.AddWithValue("@SERIAL_NO", txtEqpSerial.Text)
+            myCommand.Parameters.AddWithValue("@DESCRIPTION", txtEqpDesc.Text)
+            myCommand.Parameters.AddWithValue("@PROBLEM", txtSvcCode.Text)
+            r = myCommand.ExecuteNonQuery()
 
 
             ' A note row is only written when note text was entered. The values are spliced into
@@ -239,7 +239,7 @@ ReadNextCallNo:
             If txtNoteText.Text > "" Then
                 ' NOTE_ID is the current date and time as text. PRT_ON_WO and PRT_ON_INVOICE come
                 ' from the CONTROL_INFO defaults, or "N" if that row is missing.
-                strAccessSelect = "INSERT INTO [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[WO_NOTES] (" & _
+                strSelect = "INSERT INTO [" & Session("SVDBName") & "].[" & Session("DBOwner") & "].[WO_NOTES] (" & _
     "[WORK_ORDER_NO],[NOTE_ID]," & _
     "[DESCRIPTION],[NOTE_TEXT],[RAW_TEXT]," & _
     "[PRT_ON_WO],[PRT_ON_INVOICE])" & _
@@ -250,20 +250,20 @@ ReadNextCallNo:
     "','" & strDfltNotePrint & _
     "','" & strDfltNotePrintOnInvoice & _
     "')"
-                myAccessCommand = myAccessConnection.CreateCommand()
-                myAccessCommand.CommandText = strAccessSelect
-                r = myAccessCommand.ExecuteNonQuery()
+                myCommand = myConnection.CreateCommand()
+                myCommand.CommandText = strSelect
+                r = myCommand.ExecuteNonQuery()
             End If
 
-            myAccessConnection.Close()
-            myAccessConnection.Dispose()
-            myAccessCommand.Dispose()
+            myConnection.Close()
+            myConnection.Dispose()
+            myCommand.Dispose()
             dSet.Dispose()
             sda.Dispose()
         Finally
             'Close the connection when done with it
-            If Not myAccessConnection Is Nothing Then
-                myAccessConnection.Dispose()
+            If Not myConnection Is Nothing Then
+                myConnection.Dispose()
             End If
         End Try
 
