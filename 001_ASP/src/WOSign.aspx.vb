@@ -220,8 +220,8 @@ Public Class WOSign
         Using con As New SqlConnection(strConnString)
             Dim strQuery As String
             Dim cmd As SqlCommand
-            Dim dtEmp As DataTable
-            Dim adpEmp As SqlDataAdapter
+            Dim dtSig As DataTable
+            Dim adpSig As SqlDataAdapter
 
             ' SIG_DATA and SIG_IMAGE live on the row with task 0 and labour 0. This check plus the
             ' insert makes sure that row exists before the update.
@@ -229,11 +229,11 @@ Public Class WOSign
                 "WHERE ([WORK_ORDER_NO] = @WONo and [TASK_SEQ_NO] = 0  and [LBR_SEQ_NO] = 0)"
             cmd = New SqlCommand(strQuery, con)
             cmd.Parameters.AddWithValue("@WONo", Convert.ToString(Session("WO_NO")))
-            dtEmp = New DataTable()
+            dtSig = New DataTable()
 
-            adpEmp = New SqlDataAdapter(cmd)
-            adpEmp.Fill(dtEmp)
-            If dtEmp.Rows.Count > 0 Then
+            adpSig = New SqlDataAdapter(cmd)
+            adpSig.Fill(dtSig)
+            If dtSig.Rows.Count > 0 Then
             Else
                 con.Open()
                 ' Reuses cmd, so @WONo is already attached. Adding it again would duplicate the
